@@ -477,16 +477,16 @@ Partial Public Class mFrmプリント範囲
                     With gobjCommDB
                         txtサイズTo.Focus()
                         If .FncGET_MSG(16, 16) = True Then
-                            mcntFPstrMsg = .mstrMsg_1
+                            CntFP.mcntFPstrMsg = .mstrMsg_1
                         End If
-                        cntsubFP_Disp(5)
+                        CntFP.cntsubFP_Disp(5)
 
                         mblnERR_On = True
                     End With
                 Else
                     ' A valid range clears any earlier range message from the display.
-                    mcntFPstrMsg = ""
-                    cntsubFP_Disp(5)
+                    CntFP.mcntFPstrMsg = ""
+                    CntFP.cntsubFP_Disp(5)
 
                     mblnERR_On = False
                 End If
@@ -777,15 +777,15 @@ Partial Public Class mFrmプリント範囲
                 With gobjCommDB
                     txtメーカーTo.Focus()
                     If .FncGET_MSG(16, 16) = True Then
-                        mcntFPstrMsg = .mstrMsg_1
+                        CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
-                    cntsubFP_Disp(5)
+                    CntFP.cntsubFP_Disp(5)
 
                     mblnERR_On = True
                 End With
             Else
-                mcntFPstrMsg = ""
-                cntsubFP_Disp(5)
+                CntFP.mcntFPstrMsg = ""
+                CntFP.cntsubFP_Disp(5)
 
                 mblnERR_On = False
             End If

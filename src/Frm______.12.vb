@@ -5,9 +5,6 @@ Partial Public Class mFrmプリント範囲
 	Inherits System.Windows.Forms.Form
 
 
-	Private Const C_Left_B As Integer = 152 + 183
-	Private Const C_Left_D As Integer = 152 + 235
-	Private Const C_Left_E As Integer = 152 + 418
 	Private Const C_担当者変更 As Integer = 91
 
 	Public Function fncTanto_Nm_Get(ByVal intCd As Long) As String

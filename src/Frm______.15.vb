@@ -15,15 +15,15 @@ Partial Public Class mFrmプリント範囲
             ' layout as is.
             intIndex = 1
             '自由選択、連続選択
-            If .Item(intIndex).mintFlag = 10 Or .Item(intIndex).mintFlag = 11 Then
+            If .ElementAt(intIndex).mintFlag = 10 Or .ElementAt(intIndex).mintFlag = 11 Then
                 txt店舗From.Visible = False
                 cbo店舗From.Visible = False
                 lbl店舗NmFrom.Visible = False
                 lbl店舗NmTo.Visible = False
 
                 '名称ラベル表示
-                lbl店舗NmFrom.Top = .Item(intIndex).mintPosY
-                lbl店舗NmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+                lbl店舗NmFrom.Top = .ElementAt(intIndex).mintPosY
+                lbl店舗NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
                 ' The single name label spans 438 across the space the From/To controls used.
                 lbl店舗NmFrom.Width = 438
                 lbl店舗NmFrom.Height = C_カラー名称T
@@ -43,15 +43,15 @@ Partial Public Class mFrmプリント範囲
         With gudt項目Data
             intIndex = 27
             '自由選択、連続選択
-            If .Item(intIndex).mintFlag = 10 Or .Item(intIndex).mintFlag = 11 Then
+            If .ElementAt(intIndex).mintFlag = 10 Or .ElementAt(intIndex).mintFlag = 11 Then
                 txt店舗１From.Visible = False
                 cbo店舗１from.Visible = False
                 lbl店舗１NmFrom.Visible = False
                 lbl店舗１NmTo.Visible = False
 
                 '名称ラベル表示
-                lbl店舗１NmFrom.Top = .Item(intIndex).mintPosY
-                lbl店舗１NmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+                lbl店舗１NmFrom.Top = .ElementAt(intIndex).mintPosY
+                lbl店舗１NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
                 lbl店舗１NmFrom.Width = 438
                 lbl店舗１NmFrom.Height = C_カラー名称T
                 lbl店舗１NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -79,8 +79,8 @@ Partial Public Class mFrmプリント範囲
             lbl部門NmFrom.Visible = False
             lbl部門NmTo.Visible = False
             '名称ラベル表示
-            lbl部門NmFrom.Top = .Item(intIndex).mintPosY
-            lbl部門NmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+            lbl部門NmFrom.Top = .ElementAt(intIndex).mintPosY
+            lbl部門NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl部門NmFrom.Width = 438
             lbl部門NmFrom.Height = C_カラー名称T
             lbl部門NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -103,8 +103,8 @@ Partial Public Class mFrmプリント範囲
             lbl仕入先NmFrom.Visible = False
             lbl仕入先NmTo.Visible = False
             '名称ラベル表示
-            lbl仕入先NmFrom.Top = .Item(intIndex).mintPosY
-            lbl仕入先NmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+            lbl仕入先NmFrom.Top = .ElementAt(intIndex).mintPosY
+            lbl仕入先NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl仕入先NmFrom.Width = 438
             lbl仕入先NmFrom.Height = C_カラー名称T
             lbl仕入先NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -128,8 +128,8 @@ Partial Public Class mFrmプリント範囲
             lblメーカーNmTo.Visible = False
 
             '名称ラベル表示
-            lblメーカーNmFrom.Top = .Item(intIndex).mintPosY
-            lblメーカーNmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+            lblメーカーNmFrom.Top = .ElementAt(intIndex).mintPosY
+            lblメーカーNmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lblメーカーNmFrom.Width = 438
             lblメーカーNmFrom.Height = C_カラー名称T
             lblメーカーNmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -152,8 +152,8 @@ Partial Public Class mFrmプリント範囲
             lbl季節NmFrom.Visible = False
             lbl季節NmTo.Visible = False
             '名称ラベル表示
-            lbl季節NmFrom.Top = .Item(intIndex).mintPosY
-            lbl季節NmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+            lbl季節NmFrom.Top = .ElementAt(intIndex).mintPosY
+            lbl季節NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl季節NmFrom.Width = 438
             lbl季節NmFrom.Height = C_カラー名称T
             lbl季節NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -178,8 +178,8 @@ Partial Public Class mFrmプリント範囲
             lbl得意先NmFrom.Visible = False
             lbl得意先NmTo.Visible = False
             '名称ラベル表示
-            lbl得意先NmFrom.Top = .Item(intIndex).mintPosY
-            lbl得意先NmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+            lbl得意先NmFrom.Top = .ElementAt(intIndex).mintPosY
+            lbl得意先NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl得意先NmFrom.Width = 438
             lbl得意先NmFrom.Height = C_カラー名称T
             lbl得意先NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -202,8 +202,8 @@ Partial Public Class mFrmプリント範囲
             lbl担当者NmFrom.Visible = False
             lbl担当者NmTo.Visible = False
             '名称ラベル表示
-            lbl担当者NmFrom.Top = .Item(intIndex).mintPosY
-            lbl担当者NmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+            lbl担当者NmFrom.Top = .ElementAt(intIndex).mintPosY
+            lbl担当者NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl担当者NmFrom.Width = 438
             lbl担当者NmFrom.Height = C_カラー名称T
             lbl担当者NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -226,8 +226,8 @@ Partial Public Class mFrmプリント範囲
             lbl品番NmFrom.Visible = False
             lbl品番NmTo.Visible = False
             '名称ラベル表示
-            lbl品番NmFrom.Top = .Item(intIndex).mintPosY
-            lbl品番NmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+            lbl品番NmFrom.Top = .ElementAt(intIndex).mintPosY
+            lbl品番NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl品番NmFrom.Width = 438
             lbl品番NmFrom.Height = C_カラー名称T
             lbl品番NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -250,8 +250,8 @@ Partial Public Class mFrmプリント範囲
             lblレジNmFrom.Visible = False
             lblレジNmTo.Visible = False
             '名称ラベル表示
-            lblレジNmFrom.Top = .Item(intIndex).mintPosY
-            lblレジNmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+            lblレジNmFrom.Top = .ElementAt(intIndex).mintPosY
+            lblレジNmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lblレジNmFrom.Width = 438
             lblレジNmFrom.Height = C_カラー名称T
             lblレジNmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -274,8 +274,8 @@ Partial Public Class mFrmプリント範囲
             lbl商品NmFrom.Visible = False
             lbl商品NmTo.Visible = False
             '名称ラベル表示
-            lbl商品NmFrom.Top = .Item(intIndex).mintPosY
-            lbl商品NmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+            lbl商品NmFrom.Top = .ElementAt(intIndex).mintPosY
+            lbl商品NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl商品NmFrom.Width = 438
             lbl商品NmFrom.Height = C_カラー名称T
             lbl商品NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -298,8 +298,8 @@ Partial Public Class mFrmプリント範囲
             lblテンダーNmFrom.Visible = False
             lblテンダーNmTo.Visible = False
             '名称ラベル表示
-            lblテンダーNmFrom.Top = .Item(intIndex).mintPosY
-            lblテンダーNmFrom.Left = .Item(intIndex).mintPosX + C_Left_A
+            lblテンダーNmFrom.Top = .ElementAt(intIndex).mintPosY
+            lblテンダーNmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lblテンダーNmFrom.Width = 438
             lblテンダーNmFrom.Height = C_カラー名称T
             lblテンダーNmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
