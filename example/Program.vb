@@ -100,7 +100,7 @@ Public Module Program
             .mintFlag = 1 : .mstrGbxNm = "指定方法"
             .mintLocationX = 790 : .mintLocationY = 770 : .mintSizeWidth = 420 : .mintSizeHeight = 70
             .mblnchkNm1Flag = True : .mstrchkNm1 = "通常指定" : .mintchkNm1_X = 10 : .mintchkNm1_Y = 25 : .mblnchkNm1_Chk = True
-            .mblnchkNm2Flag = True : .mstrchkNm2 = "期間指定" : .mintchkNm2_X = 150 : .mintchkNm2_Y = 25
+            .mblnchkNm6Flag = True : .mstrchkNm6 = "期間指定" : .mintchkNm6_X = 150 : .mintchkNm6_Y = 25     '期間指定は６番目（rbn2_6）
         End With
         frm.gudtCommandData = New mFrmプリント範囲.Command項目(1) {}
 

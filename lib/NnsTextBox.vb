@@ -159,8 +159,8 @@ Namespace NnsTextBox
                 If decValue \ 100 > 23 OrElse decValue Mod 100 > 59 Then Return False
             End If
 
-            '日付を / 付きで入れた時は桁がそろわないので書式を掛けない（日付のチェックと整形はフォーム側）
-            If NnsMode = USE_MODE.Date_Mode AndAlso Text.Contains("/") Then Return True
+            '日付を / 付きや短く入れた時は書式を掛けない（短い年月の補い、日付のチェックと整形はフォーム側）
+            If NnsMode = USE_MODE.Date_Mode AndAlso (Text.Contains("/") OrElse strCore.Length < FncStrip(NnsFormat).Length) Then Return True
             If NnsFormat <> "" Then Text = Format(decValue, NnsFormat)
             Return True
         End Function

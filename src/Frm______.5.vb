@@ -638,8 +638,8 @@ Partial Public Class mFrmプリント範囲
 			Exit Sub
 		End If
 		If gudt項目Data(29).mintToTxtFlag <> 1 Then
-			' Tag 33 marks the maker group lookup, as 23 does for class.
-			Me.ActiveControl.Tag = 33
+			' Tag 57 marks the maker group lookup, as 23 does for class.
+			Me.ActiveControl.Tag = 57
 			subタグ処理()
 		End If
 	End Sub

@@ -230,7 +230,7 @@ Partial Public Class mFrmプリント範囲
 			Sub店舗１自由選択()
 		Else
 			If gudt項目Data(27).mintToTxtFlag = 0 Then
-				Me.ActiveControl.Tag = 1
+				Me.ActiveControl.Tag = 53
 				subタグ処理()
 			End If
 		End If

@@ -86,8 +86,14 @@ Public Class Frmプリント範囲_Wait
         Me.Controls.Add(New System.Windows.Forms.Label With {.Text = "しばらくお待ちください。", .Dock = System.Windows.Forms.DockStyle.Fill, .TextAlign = System.Drawing.ContentAlignment.MiddleCenter})
     End Sub
 
-    Private Sub Frmプリント範囲_Wait_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    ''' <summary>
+    ''' 呼出し側の ShowDialog：出して描画し、すぐ閉じる。モーダルのループは回さない（商品コンボの DropDown
+    ''' から呼ばれ、Mono ではモーダルのループの後、開いた一覧で選んでも SelectionChangeCommitted が来ない）。
+    ''' </summary>
+    Public Shadows Function ShowDialog() As System.Windows.Forms.DialogResult
+        Me.Show()
         Me.Refresh()
         Me.Close()
-    End Sub
+        Return System.Windows.Forms.DialogResult.OK
+    End Function
 End Class
