@@ -115,6 +115,9 @@ Public Module Program
         frm.CntHP.mcntHP_NAME(6) = "1"
         frm.CntHP.mcntHP_NAME(7) = "端末１"
         frm.CntHP.mcntHP_NAME(8) = "1"
+        ' The first box holds the focus while the dialog loads (Mono gives it only after Shown), so a
+        ' list opened by the start-up staff check clears the dialog's cancel flag as it takes the focus.
+        AddHandler frm.Load, Sub() frm.txt店舗From.Focus()
     End Sub
 
     Private Sub Print(ByVal strEvent As String, ByVal intValue As Integer)

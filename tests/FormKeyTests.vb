@@ -271,9 +271,6 @@ Public Class FormKeyTests
             Sub(f)
                 '初期設定の担当者を 9（無い）にする
                 IO.File.WriteAllText(strXml, IO.File.ReadAllText(strXml).Replace("<Xml担当者>1</Xml担当者>", "<Xml担当者>9</Xml担当者>"))
-                'Windows では Shown の時に先頭の欄がフォーカスを持ち、一覧を開くとその LostFocus が取消フラグを戻す。
-                'Mono は Shown の後でフォーカスを渡すので、Windows と同じく Load のうちに渡しておく。
-                AddHandler f.Load, Sub() f.txt店舗From.Focus()
             End Sub)
         Try
             Assert.Equal("3", frm.CntHP.mcntHP_NAME(8))
