@@ -16,17 +16,4 @@ Public Module TestForm
         Application.DoEvents()
         Return frm
     End Function
-
-    ''' <summary>Runs act once the next modal window (a list, dialog or message box) is up, on the UI thread.</summary>
-    Public Sub OnNextModal(ByVal act As Action(Of Form))
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 Dim frmTop As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
-                                 If frmTop Is Nothing Then Exit Sub
-                                 tmr.Stop()
-                                 tmr.Dispose()
-                                 act(frmTop)
-                             End Sub
-        tmr.Start()
-    End Sub
 End Module
