@@ -460,6 +460,7 @@ Partial Public Class mFrmプリント範囲
     End Sub
 
     Private Sub subgdtbRegmf_Nm_Get条件()
+        gdtbRegmf.Clear()
 
         If Not FncSyohn_Home_Chk() Then Return
 

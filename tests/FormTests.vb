@@ -199,6 +199,23 @@ Public Class FormTests
         End Try
     End Sub
 
+    ''' <summary>The register names are reloaded for the store in the store range when it changes.</summary>
+    <Fact>
+    Public Sub The_register_names_follow_the_store()
+        Dim frm As mFrmプリント範囲 = TestForm.Open()
+        Try
+            For Each strTenpo As String In {"1", "2"}
+                Leave(frm.txt店舗From, strTenpo, frm.txt店舗To)
+                Leave(frm.txt店舗To, strTenpo, frm.txtレジFrom)
+                Leave(frm.txtレジFrom, "1", frm.txtレジTo)
+                Leave(frm.txtレジTo, "2", frm.txt委託From)
+            Next
+            Assert.Equal({"駅前１号機", ""}, {frm.lblレジNmFrom.Text, frm.lblレジNmTo.Text})
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     ''' <summary>The copy flag (店舗 in the example) copies From to To on Enter and on a combo pick; without it (店舗１) To stays.</summary>
     <Fact>
     Public Sub The_copy_flag_copies_From_to_To()
