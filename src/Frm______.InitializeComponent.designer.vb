@@ -14,12 +14,12 @@ Partial Public Class mFrmプリント範囲
         Me.lbl年月 = CreateTitleLabel() : Me.lbl年月から = CreateからLabel()
         Me.lbl年月NmFrom = CreateNmLabel() : Me.lbl年月NmTo = CreateNmLabel() : Me.lbl年月Note = CreateNoteLabel()
         Me.txt年月From = CreateDateTextBox("0000/00") : Me.txt年月To = CreateDateTextBox("0000/00")
-        Me.cbo年月From = CreateComboBox() : Me.cbo年月To = CreateComboBox()
+        Me.cbo年月From = CreateComboBox() : Me.cbo年月To = CreateComboBox() : Me.cbo年月From.Tag = 3 : Me.cbo年月To.Tag = 4
         '日付
         Me.lbl日付 = CreateTitleLabel() : Me.lbl日付から = CreateからLabel()
         Me.lbl日付NmFrom = CreateNmLabel() : Me.lbl日付NmTo = CreateNmLabel() : Me.lbl日付Note = CreateNoteLabel()
         Me.txt日付From = CreateDateTextBox("0000/00/00") : Me.txt日付To = CreateDateTextBox("0000/00/00")
-        Me.cbo日付From = CreateComboBox() : Me.cbo日付To = CreateComboBox()
+        Me.cbo日付From = CreateComboBox() : Me.cbo日付To = CreateComboBox() : Me.cbo日付From.Tag = 5 : Me.cbo日付To.Tag = 6
         '大分類
         Me.lbl大分類 = CreateTitleLabel() : Me.lbl大分類から = CreateからLabel()
         Me.lbl大分類NmFrom = CreateNmLabel() : Me.lbl大分類NmTo = CreateNmLabel() : Me.lbl大分類Note = CreateNoteLabel()
@@ -102,27 +102,27 @@ Partial Public Class mFrmプリント範囲
         Me.lbl年月日 = CreateTitleLabel() : Me.lbl年月日から = CreateからLabel()
         Me.lbl年月日NmFrom = CreateNmLabel() : Me.lbl年月日NmTo = CreateNmLabel() : Me.lbl年月日note = CreateNoteLabel()
         Me.txt年月日From = CreateDateTextBox("0000/00/00") : Me.txt年月日To = CreateDateTextBox("0000/00/00")
-        Me.cbo年月日From = CreateComboBox() : Me.cbo年月日To = CreateComboBox()
+        Me.cbo年月日From = CreateComboBox() : Me.cbo年月日To = CreateComboBox() : Me.cbo年月日From.Tag = 39 : Me.cbo年月日To.Tag = 40
         '年月日２
         Me.lbl年月日２ = CreateTitleLabel() : Me.lbl年月日２から = CreateからLabel()
         Me.lbl年月日２NmFrom = CreateNmLabel() : Me.lbl年月日２NmTo = CreateNmLabel() : Me.lbl年月日２Note = CreateNoteLabel()
         Me.txt年月日２From = CreateDateTextBox("0000/00/00") : Me.txt年月日２To = CreateDateTextBox("0000/00/00")
-        Me.cbo年月日２From = CreateComboBox() : Me.cbo年月日２To = CreateComboBox()
+        Me.cbo年月日２From = CreateComboBox() : Me.cbo年月日２To = CreateComboBox() : Me.cbo年月日２From.Tag = 41 : Me.cbo年月日２To.Tag = 42
         '年月日３
         Me.lbl年月日３ = CreateTitleLabel() : Me.lbl年月日３から = CreateからLabel()
         Me.lbl年月日３NmFrom = CreateNmLabel() : Me.lbl年月日３NmTo = CreateNmLabel() : Me.lbl年月日３Note = CreateNoteLabel()
         Me.txt年月日３From = CreateDateTextBox("0000/00/00") : Me.txt年月日３To = CreateDateTextBox("0000/00/00")
-        Me.cbo年月日３From = CreateComboBox() : Me.cbo年月日３To = CreateComboBox()
+        Me.cbo年月日３From = CreateComboBox() : Me.cbo年月日３To = CreateComboBox() : Me.cbo年月日３From.Tag = 43 : Me.cbo年月日３To.Tag = 44
         '年月日４
         Me.lbl年月日４ = CreateTitleLabel() : Me.lbl年月日４から = CreateからLabel()
         Me.lbl年月日４NmFrom = CreateNmLabel() : Me.lbl年月日４NmTo = CreateNmLabel() : Me.lbl年月日４Note = CreateNoteLabel()
         Me.txt年月日４From = CreateDateTextBox("0000/00/00") : Me.txt年月日４To = CreateDateTextBox("0000/00/00")
-        Me.cbo年月日４From = CreateComboBox() : Me.cbo年月日４To = CreateComboBox()
+        Me.cbo年月日４From = CreateComboBox() : Me.cbo年月日４To = CreateComboBox() : Me.cbo年月日４From.Tag = 45 : Me.cbo年月日４To.Tag = 46
         '年月日５
         Me.lbl年月日５ = CreateTitleLabel() : Me.lbl年月日５から = CreateからLabel()
         Me.lbl年月日５NmFrom = CreateNmLabel() : Me.lbl年月日５NmTo = CreateNmLabel() : Me.lbl年月日５Note = CreateNoteLabel()
         Me.txt年月日５From = CreateDateTextBox("0000/00/00") : Me.txt年月日５To = CreateDateTextBox("0000/00/00")
-        Me.cbo年月日５From = CreateComboBox() : Me.cbo年月日５To = CreateComboBox()
+        Me.cbo年月日５From = CreateComboBox() : Me.cbo年月日５To = CreateComboBox() : Me.cbo年月日５From.Tag = 47 : Me.cbo年月日５To.Tag = 48
         'カラー名称
         Me.lblカラー名称 = CreateTitleLabel() : Me.lblカラー名称から = CreateからLabel()
         Me.lblカラー名称Note = CreateNoteLabel()
@@ -204,6 +204,7 @@ Partial Public Class mFrmプリント範囲
         Me.lblVer.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         'CntHP / CntFP
         Me.CntHP.Dock = System.Windows.Forms.DockStyle.Top
+        Me.CntHP.TabStop = False
         Me.CntFP.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.CntFP.TabIndex = 200
         'mFrmプリント範囲

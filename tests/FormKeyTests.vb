@@ -127,6 +127,25 @@ Public Class FormKeyTests
         End Try
     End Sub
 
+    ''' <summary>The ▼ beside a date box opens the calendar of its own row, and the pick lands in that box.</summary>
+    <Fact>
+    Public Sub The_date_button_opens_its_rows_calendar()
+        Dim frm As mFrmプリント範囲 = TestForm.Open()
+        Try
+            OnNext(Of FrmMCalendar.mFrmMCalendar)(Sub(cal)
+                                                      cal.mclMCalender1.SetDate(#2/14/2026#)
+                                                      CmdKey(cal, Keys.Enter)
+                                                  End Sub)
+            frm.txt年月日３To.Text = "2026/02/10"
+            frm.cbo年月日３To.Focus()
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+                Invoke(frm.cbo年月日３To, New Object() {EventArgs.Empty})
+            Assert.Equal("2026/02/14", frm.txt年月日３To.Text)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub A_sales_time_range_out_of_order_shows_the_message()
         Dim frm As mFrmプリント範囲 = TestForm.Open()
@@ -213,6 +232,20 @@ Public Class FormKeyTests
             frm.CntFP.cntFkey_Down_Chk(13)               'パネルの F13
             Assert.Equal("パスワードが違います。", frm.CntFP.mcntFPstrMsg)
             Assert.Equal("佐藤 花子", frm.CntHP.mcntHP_NAME(9))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    ''' <summary>F13 clicked on the function-key panel (the focus on the panel) takes the picked staff.</summary>
+    <Fact>
+    Public Sub F13_from_the_panel_takes_the_picked_staff()
+        Dim frm As mFrmプリント範囲 = TestForm.Open()
+        Try
+            OnNext(Of frmMASTER_GET.mfrmMASTER_GET)(Sub(lst) PickStaff(lst, 3))
+            frm.CntFP.Controls.OfType(Of Button)().First(Function(b) b.Enabled).Focus()
+            frm.CntFP.cntFkey_Down_Chk(13)
+            Assert.Equal({"3", "鈴木 一郎"}, {frm.CntHP.mcntHP_NAME(8), frm.CntHP.mcntHP_NAME(9)})
         Finally
             frm.Close()
         End Try
