@@ -301,7 +301,7 @@ Partial Public Class mFrmプリント範囲
                             .mstrInCond1_Name = Replace(lbl大分類.Text, "*", "")
 
                             '2006/07/15 Add Start
-                            If txt分類To.Visible = False Then
+                            If txt大分類To.Visible = False Then
                                 .mlngInCond1_From = txt大分類From.Text
                                 .mlngInCond1_To = txt大分類From.Text
                             Else

@@ -22,7 +22,7 @@ Partial Public Class mFrmプリント範囲
         'エラーが発生する状態のとき、処理を行わない
         If NnsTextBox.NnsTextBox.NnsErrValueSh = False Then
 
-            '設定終了日付がブランクなら０をセット（設定終了日付は、ブランク可の為）
+            '設定終了日付がブランクなら０（年月日１～５は終了なしの99999999）をセット（設定終了日付は、ブランク可の為）
             '-----------------------------------------------------
 
             '年月
@@ -128,9 +128,8 @@ Partial Public Class mFrmプリント範囲
                 If RtnInt = True Then
                     If txt年月日To.Visible = True Then
 
-                        If txt年月日To.Text = Nothing Then : txt年月日To.Text = "0" : End If
-                        ' 99999999 is accepted unchanged as an open end. A blank end becomes "0"
-                        ' and still goes to IsDate.
+                        If txt年月日To.Text = Nothing Then : txt年月日To.Text = "99999999" : End If
+                        ' 99999999 is accepted unchanged as an open end, and a blank end becomes it.
                         If CInt(Replace(txt年月日To.Text, "/", "")) = 99999999 Then
                         Else
 
@@ -167,8 +166,8 @@ Partial Public Class mFrmプリント範囲
                 If RtnInt = True Then
                     If txt年月日２To.Visible = True Then
 
-                        If txt年月日２To.Text = Nothing Then : txt年月日２To.Text = "0" : End If
-                        ' Same rule: 99999999 is an accepted open end.
+                        If txt年月日２To.Text = Nothing Then : txt年月日２To.Text = "99999999" : End If
+                        ' Same rule: a blank end becomes 99999999, an accepted open end.
                         If CInt(Replace(txt年月日２To.Text, "/", "")) = 99999999 Then
                         Else
 
@@ -205,8 +204,8 @@ Partial Public Class mFrmプリント範囲
                 If RtnInt = True Then
                     If txt年月日３To.Visible = True Then
 
-                        If txt年月日３To.Text = Nothing Then : txt年月日３To.Text = "0" : End If
-                        ' Same rule: 99999999 is an accepted open end.
+                        If txt年月日３To.Text = Nothing Then : txt年月日３To.Text = "99999999" : End If
+                        ' Same rule: a blank end becomes 99999999, an accepted open end.
                         If CInt(Replace(txt年月日３To.Text, "/", "")) = 99999999 Then
                         Else
 
@@ -243,8 +242,8 @@ Partial Public Class mFrmプリント範囲
                 If RtnInt = True Then
                     If txt年月日４To.Visible = True Then
 
-                        If txt年月日４To.Text = Nothing Then : txt年月日４To.Text = "0" : End If
-                        ' Same rule: 99999999 is an accepted open end.
+                        If txt年月日４To.Text = Nothing Then : txt年月日４To.Text = "99999999" : End If
+                        ' Same rule: a blank end becomes 99999999, an accepted open end.
                         If CInt(Replace(txt年月日４To.Text, "/", "")) = 99999999 Then
                         Else
 
@@ -280,8 +279,8 @@ Partial Public Class mFrmプリント範囲
                 If RtnInt = True Then
                     If txt年月日５To.Visible = True Then
 
-                        If txt年月日５To.Text = Nothing Then : txt年月日５To.Text = "0" : End If
-                        ' Same rule: 99999999 is an accepted open end.
+                        If txt年月日５To.Text = Nothing Then : txt年月日５To.Text = "99999999" : End If
+                        ' Same rule: a blank end becomes 99999999, an accepted open end.
                         If CInt(Replace(txt年月日５To.Text, "/", "")) = 99999999 Then
                         Else
 

@@ -514,6 +514,7 @@ fncColor_Nm_Get_Exit:
             '初期設定と検索値がない場合の処理
             If txtカラーTo.Text = Nothing Then
                 txtカラーTo.Text = gudt項目Data(17).mlngInitTo
+                lblカラーNmTo.Text = fncColor_Nm_Get(CInt(txtカラーTo.Text))
                 mblnERR_On = True   '2013/02/18 Add
             Else
                 lblカラーNmTo.Text = fncColor_Nm_Get(CInt(txtカラーTo.Text))

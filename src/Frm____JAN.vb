@@ -712,8 +712,8 @@ Partial Public Class mFrmプリント範囲
         Else
 
             If txt得意先To.Text = vbNullString Then
-                ' The name label is not updated when the default is filled in here.
                 txt得意先To.Text = gudt項目Data(10).mlngInitTo
+                lbl得意先NmTo.Text = fnckmf_Nm_Get(txt得意先To.Text)
                 mblnERR_On = True
             Else
                 If txt得意先To.Text <> CStr(gudt項目Data(10).mlngInitTo) Then

@@ -229,7 +229,9 @@ Partial Public Class mFrmプリント範囲
         '------------------------------
         If gudt項目Data.Length > 27 Then
             If gudt項目Data(27).mintFlag = 1 Then
-                If gintDispSort_03 = 1 Then
+                ' Not when the store row (item 1) has sorted them already: a second sort would clear
+                ' the tables its combos are bound to.
+                If gintDispSort_03 = 1 And gudt項目Data(1).mintFlag <> 1 Then
                     Call SubCboBox_Sort(gdtbTenpo)
                     Call SubCboBox_Sort(gdtbTenpoS)
                 End If
@@ -461,9 +463,9 @@ Partial Public Class mFrmプリント範囲
 
             'Insert start 05.06.22
             If txtサイズTo.Text = vbNullString Then
-                ' An empty end field gets the configured end default. The name label is not
-                ' refreshed in this branch.
+                ' An empty end field gets the configured end default and its name.
                 txtサイズTo.Text = gudt項目Data(18).mlngInitTo
+                lblサイズNmTo.Text = fncSize_Nm_Get(CInt(txtサイズTo.Text))
                 mblnERR_On = True
             Else
                 'path fns005   chg 95.04.20

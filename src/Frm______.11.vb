@@ -503,6 +503,8 @@ Partial Public Class mFrmプリント範囲
                 '---------------------------------------------
                 Me.txt商品To.Text = gudt項目Data(9).mlngInitTo
 
+                Me.lbl商品NmTo.Text = fncSyohn_Nm_Get(CLng(txt商品To.Text))
+
                 '未入力が認められないとき
                 mblnERR_On = True
             Else

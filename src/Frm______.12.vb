@@ -81,6 +81,7 @@ Partial Public Class mFrmプリント範囲
 
 			If txt担当者To.Text = Nothing Then
 				txt担当者To.Text = gudt項目Data(11).mlngInitTo
+				lbl担当者NmTo.Text = fncTanto_Nm_Get(txt担当者To.Text)
 				mblnERR_On = True
 			Else
 				lbl担当者NmTo.Text = fncTanto_Nm_Get(txt担当者To.Text)

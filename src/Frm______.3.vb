@@ -76,8 +76,9 @@ Partial Public Class mFrmプリント範囲
         gobjCommDB.mstrPATH = gstrAPL_PATH
         'システムクラスの初期処理
         If gobjCommDB.pfc共通開始(True) = False Then
-            ' Returns from Load only, so every later step of Load is skipped.
+            ' Closes the form, so every later step of Load, and Shown, is skipped.
             MsgBox("プログラム開始できませんでした。強制終了いたします。")
+            Me.Close()
             Exit Sub
         End If
         ' A closed connection means this form opens its own and owns it (mblnDBOpen True). An open
@@ -85,6 +86,7 @@ Partial Public Class mFrmプリント範囲
         If mcnnMate.State = ConnectionState.Closed Then
             If gobjCommDB.pfcDBOpen = False Then
                 MsgBox("データベースに接続できませんでした。強制終了いたします。")
+                Me.Close()
                 Exit Sub
             Else
                 mcnnMate = gobjCommDB.mcnnMate
@@ -424,6 +426,8 @@ Partial Public Class mFrmプリント範囲
     ''' slot after each holds its To box.
     ''' </summary>
     Private Sub Frmプリント範囲_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        ' A Load that could not start has closed the form, and nothing is set up to show.
+        If Me.IsDisposed Then Exit Sub
         'テキストボックス登録
         cntTextBox(1) = txt店舗From                '店舗Ｆ
         cntTextBox(3) = txt年月From                 '年月度

@@ -368,7 +368,7 @@ Partial Public Class mFrmプリント範囲
             blnRet = False
         End Try
 
-        mdrdMate.Close()
+        If mdrdMate IsNot Nothing Then mdrdMate.Close()
 
         Return blnRet
     End Function

@@ -148,8 +148,8 @@ Partial Public Class mFrmプリント範囲
 			
 		Else
 			If txtクラスTo.Text = Nothing Then
-				' In this branch the name label is not refreshed for the default value.
 				txtクラスTo.Text = CStr(gudt項目Data(12).mlngInitTo)
+				lblクラスNmTo.Text = fncclass_Nm_Get(CInt(txtクラスTo.Text))
 				mblnERR_On = True
 			Else
 				lblクラスNmTo.Text = fncclass_Nm_Get(CInt(txtクラスTo.Text))
@@ -381,6 +381,7 @@ Partial Public Class mFrmプリント範囲
 		Else
 			If txtテンダーTo.Text = Nothing Then
 				txtテンダーTo.Text = CStr(gudt項目Data(28).mlngInitTo)
+				lblテンダーNmTo.Text = fncTender_Nm_Get(CInt(txtテンダーTo.Text))
 				mblnERR_On = True
 			Else
 				lblテンダーNmTo.Text = fncTender_Nm_Get(CInt(txtテンダーTo.Text))
@@ -423,7 +424,7 @@ Partial Public Class mFrmプリント範囲
 		' Flags 10 and 11 switch the label to the multi-select dialog instead of the code lookup.
 		If gudt項目Data(28).mintFlag = 10 Or gudt項目Data(28).mintFlag = 11 Then
 			Subテンダー自由選択()
-		ElseIf gudt項目Data(11).mintToTxtFlag = 0 Then
+		ElseIf gudt項目Data(28).mintToTxtFlag = 0 Then
 			subタグ処理()
 		End If
 	End Sub
@@ -592,6 +593,7 @@ Partial Public Class mFrmプリント範囲
 		Else
 			If txtメーカーGPTo.Text = Nothing Then
 				txtメーカーGPTo.Text = CStr(gudt項目Data(29).mlngInitTo)
+				lblメーカーGPNmTo.Text = fncMakerGp_Nm_Get(CInt(txtメーカーGPTo.Text))
 				mblnERR_On = True
 			Else
 				lblメーカーGPNmTo.Text = fncMakerGp_Nm_Get(CInt(txtメーカーGPTo.Text))

@@ -82,11 +82,11 @@ Partial Public Class mFrmプリント範囲
 				.mintレジ選択 = gudt項目Data(15).mintFlag
 				.mstr名称 = Replace(Replace(lblレジ.Text, "*", ""), ":", "")
 				If gudt項目Data(1).mintFlag = 1 Then
-					.mintTenpo_S = txt店舗From.Text
+					.mintTenpo_S = CInt(Val(txt店舗From.Text))
 					If gudt項目Data(1).mintToTxtFlag = 0 Then
-						.mintTenpo_E = txt店舗From.Text
+						.mintTenpo_E = CInt(Val(txt店舗From.Text))
 					Else
-						.mintTenpo_E = txt店舗To.Text
+						.mintTenpo_E = CInt(Val(txt店舗To.Text))
 					End If
 				End If
 				.mintReg_S = gudt項目Data(15).mlngInitFrom
@@ -584,10 +584,10 @@ Partial Public Class mFrmプリント範囲
 
         If mblnChk_Cancel = False And txt季節To.NnsErrValue = False Then
 
-            ' An empty To box is filled with the default, but its name label is not refreshed in
-            ' this branch.
+            ' An empty To box is filled with the default and its name.
             If Me.txt季節To.Text = vbNullString Then
                 Me.txt季節To.Text = gudt項目Data(19).mlngInitTo
+                Me.lbl季節NmTo.Text = fncKisetu_Nm_Get(CInt(Me.txt季節To.Text))
                 mblnERR_On = True
             Else
                 Me.lbl季節NmTo.Text = fncKisetu_Nm_Get(CInt(Me.txt季節To.Text))

@@ -252,6 +252,7 @@ Partial Public Class mFrmプリント範囲
 			End If
 
 		End With
+		mfrmCAL.Dispose()
 		mfrmCAL = Nothing
 		' Repaints this form after the modal calendar closes over it.
 		Me.Refresh()

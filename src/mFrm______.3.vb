@@ -39,6 +39,7 @@ Partial Public Class mFrmプリント範囲
             ' field takes this branch.
             If txtレジTo.Text = Nothing Then
                 txtレジTo.Text = gudt項目Data(15).mlngInitTo
+                lblレジNmTo.Text = fncRegmf_Nm_Get(txtレジTo.Text)
                 ' This marks that a default was filled in. The order check below overwrites the
                 ' flag whenever it runs.
                 mblnERR_On = True
@@ -605,8 +606,9 @@ Partial Public Class mFrmプリント範囲
             If e.KeyCode = Keys.Enter Then
                 If txt年月From.Text <> Nothing Then
                     ' Removing "/" and appending day 01 turns "1234/05" into "1234/05/01" for
-                    ' IsDate. CInt throws if the rest is not numeric.
-                    If IsDate(Format(CInt(Replace(txt年月From.Text, "/", "")) * 100 + 1, "0000/00/00")) = False Then
+                    ' IsDate, so only a valid year-month arms the copy. CInt throws if the rest is
+                    ' not numeric.
+                    If IsDate(Format(CInt(Replace(txt年月From.Text, "/", "")) * 100 + 1, "0000/00/00")) = True Then
                         mblnFromTo = True
                     End If
                 End If

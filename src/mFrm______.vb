@@ -322,13 +322,13 @@ Partial Public Class mFrmプリント範囲
             'Mod Start 2006/05/10
             '処理区分 99のとき キーが時々変わらない（99のとき ﾎｰﾑが０になることが合った為の処置）?
             intK店舗min = gFrmMs_Get.mintIn処理店舗
-            ' When the category item is off (flag 0) or has no To box, the range 0..9999 is used.
-            ' Otherwise the From and To boxes give the bounds. CInt throws on blank or non-numeric
-            ' text.
+            ' When the category item is off (flag 0), or has no To box and From 0, the range 0..9999
+            ' is used. Otherwise the From and To boxes give the bounds. CInt throws on blank or
+            ' non-numeric text.
             If gudt項目Data(5).mintFlag = 0 Then '分類
                 intK分類min = 0
                 intk分類ｍax = 9999
-            ElseIf txt分類To.Visible = False Then
+            ElseIf txt分類To.Visible = False And CInt(txt分類From.Text) = 0 Then
                 intK分類min = 0
                 intk分類ｍax = 9999
             ElseIf txt分類To.Visible = False Then

@@ -29,8 +29,8 @@ Public Class FormKeyTests
             Invoke(frm, New Object() {New Message(), k})
     End Sub
 
-    ''' <summary>Runs act on the next visible modal form of type T (a list, calendar, password dialog or message).</summary>
-    Private Shared Sub OnNext(Of T As Form)(ByVal act As Action(Of T), Optional ByVal fncSkip As Func(Of T, Boolean) = Nothing)
+    ''' <summary>Runs act on the next visible modal form of type T (a list, calendar, password dialog or message); the returned timer is disposed when none may come.</summary>
+    Private Shared Function OnNext(Of T As Form)(ByVal act As Action(Of T), Optional ByVal fncSkip As Func(Of T, Boolean) = Nothing) As Timer
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
                                  Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(
@@ -41,7 +41,8 @@ Public Class FormKeyTests
                                  act(frm)
                              End Sub
         tmr.Start()
-    End Sub
+        Return tmr
+    End Function
 
     ''' <summary>In the staff list, picks the row of staff lngCd with Enter.</summary>
     Private Shared Sub PickStaff(ByVal frm As frmMASTER_GET.mfrmMASTER_GET, ByVal lngCd As Long)
@@ -73,6 +74,15 @@ Public Class FormKeyTests
             Assert.Equal(strYear & "/05", frm.txt年月From.Text)
             Assert.Equal(strYear & "/04/21", frm.txt日付From.Text)
             Assert.Equal("2027/06/20", frm.txt日付To.Text)
+
+            '複写の指定があれば、正しい年月を Enter で To へ写す
+            frm.gudt項目Data(2).mintCopyFlag = 1
+            frm.txt年月From.Focus()
+            frm.txt年月From.Text = "202608"
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).
+                Invoke(frm.txt年月From, New Object() {New KeyEventArgs(Keys.Enter)})
+            Application.DoEvents()
+            Assert.Equal("2026/08", frm.txt年月To.Text)
         Finally
             frm.Close()
         End Try
@@ -172,11 +182,18 @@ Public Class FormKeyTests
             frm.CntFP.cntFkey_Down_Chk(6)                '同じキーをパネルから
             Assert.Equal({5, 6}, lst)
 
+            frm.txt年月日To.Text = ""                      '空の終了日は終わり無し（99999999）で通る
+            Dim tmr As Timer = OnNext(Of Form)(Sub(f) f.Close())
+            Key(frm, Keys.F7)
+            tmr.Dispose()
+            Assert.Equal({5, 6, 7}, lst)
+            Assert.Equal("99999999", frm.txt年月日To.Text)
+
             frm.txt日付From.Text = "2026/13/40"
             OnNext(Of Form)(Sub(f) f.Close())            '日付入力を確認してください
             Key(frm, Keys.F5)
             Key(frm, Keys.F2)                            '使わないキー
-            Assert.Equal({5, 6}, lst)
+            Assert.Equal({5, 6, 7}, lst)
             Assert.Same(frm.txt日付From, frm.ActiveControl)
         Finally
             frm.Close()
@@ -294,6 +311,23 @@ Public Class FormKeyTests
         Finally
             frm.Close()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Without_its_settings_the_dialog_says_so_and_closes()
+        Dim blnMsg As Boolean = False, blnShown As Boolean = False
+        OnNext(Of Form)(Sub(f)
+                            blnMsg = True                '開始できませんでした
+                            f.Close()
+                        End Sub)
+        Dim frm As mFrmプリント範囲 = TestForm.Open(
+            Sub(f)
+                AddHandler f.Frmプリント範囲_ShownGo, Sub() blnShown = True
+                IO.File.Delete(IO.Path.Combine(Application.StartupPath, clsCommDB.mclsCommDB.C_XML_FILE))
+            End Sub)
+        Assert.True(blnMsg)
+        Assert.False(blnShown)
+        Assert.True(frm.IsDisposed)
     End Sub
 
     <Fact>

@@ -98,6 +98,21 @@ Public Class FormLookupTests
         End Try
     End Sub
 
+    ''' <summary>The register selection opens while the store box the user is in is still empty (its ranges' defaults are all stores).</summary>
+    <Fact>
+    Public Sub The_register_selection_opens_while_the_store_box_is_empty()
+        Dim frm As mFrmプリント範囲 = TestForm.Open(Sub(f) f.gudt項目Data(15).mintFlag = 10)
+        Try
+            frm.txt店舗From.Focus()
+            frm.txt店舗From.Text = ""
+            OnNext(Of Frmレジ選択.mFrmレジ選択)(Sub(f) CType(f.Controls("btnOK"), Button).PerformClick())
+            Click(frm.lblレジ)
+            Assert.Equal("本店１号機,本店２号機,駅前１号機,", frm.lblレジNmFrom.Text)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub End_in_the_department_box_picks_a_class_then_one_of_its_departments()
         Dim frm As mFrmプリント範囲 = TestForm.Open()

@@ -177,6 +177,9 @@ Public Class FormTests
             Assert.Equal(5, CInt(dtb.Rows(0)("CD")))
             Assert.True(frm.FncTENPO_DataTable_Get(dtb, 6, 9))
             Assert.Equal(0, CInt(dtb.Rows.Cast(Of DataRow)().Single()("CD")))
+            Using frmClosed As New mFrmプリント範囲           '接続が開いていなければ False
+                Assert.False(frmClosed.FncTENPO_DataTable_Get(dtb, 4, 9))
+            End Using
 
             '品番の名称はメーカー（gintMakerSiire = 1 なら仕入先）と品番で
             Assert.Equal({"ボタンダウンシャツ", ""}, {frm.fncHINBAN_Nm_Get(10, "A-200"), frm.fncHINBAN_Nm_Get(20, "A-200")})
@@ -264,19 +267,21 @@ Public Class FormTests
         End Try
     End Sub
 
-    ''' <summary>Options come from the name master: 999/439 = 1 stops the typed category's auto-fill.</summary>
+    ''' <summary>Options come from the name master: 999/439 = 1 stops the typed category's auto-fill, 999/101 = 1 sorts the store lists by name.</summary>
     <Fact>
-    Public Sub The_name_master_option_turns_the_category_auto_fill_off()
+    Public Sub The_name_master_options_turn_the_category_auto_fill_off_and_sort_the_stores()
         Dim objCommDB As clsCommDB.mclsCommDB = TestDb.Open()
-        TestDb.Exec(objCommDB, "DELETE FROM SNAME WHERE KAISYA = 1 AND MAIN = 999 AND SUB = 439")
-        TestDb.Exec(objCommDB, "INSERT INTO SNAME (KAISYA, MAIN, SUB, NM, VALUE1) VALUES (1, 999, 439, '部門自動表示', 1)")
+        TestDb.Exec(objCommDB, "DELETE FROM SNAME WHERE KAISYA = 1 AND MAIN = 999 AND SUB IN (101, 439)")
+        TestDb.Exec(objCommDB, "INSERT INTO SNAME (KAISYA, MAIN, SUB, NM, VALUE1) VALUES (1, 999, 439, '部門自動表示', 1), (1, 999, 101, '店舗名順', 1)")
         Dim frm As mFrmプリント範囲 = Nothing
         Try
             frm = TestForm.Open()
             Leave(frm.txt大分類From, "1", frm.txt大分類To)
             Assert.Equal({"衣料", "0", "0"}, {frm.lbl大分類NmFrom.Text, frm.txt分類From.Text, frm.txt部門From.Text})
+            '店舗と店舗１の両方の一覧が名前順で残る
+            Assert.Equal({4, 2}, {frm.cbo店舗From.Items.Count, frm.cbo店舗１From.Items.Count})
         Finally
-            TestDb.Exec(objCommDB, "DELETE FROM SNAME WHERE KAISYA = 1 AND MAIN = 999 AND SUB = 439")
+            TestDb.Exec(objCommDB, "DELETE FROM SNAME WHERE KAISYA = 1 AND MAIN = 999 AND SUB IN (101, 439)")
             objCommDB.mcnnMate.Close()
             If frm IsNot Nothing Then frm.Close()
         End Try
