@@ -9,40 +9,11 @@ Public Class FormKeyTests
 
     Private Const C_MSG16 As String = "開始が終了より大きくなっています。"
 
-    ''' <summary>Types strText into txt and leaves it for txtNext, so the box's LostFocus checks run.</summary>
-    Private Shared Sub Leave(ByVal txt As TextBox, ByVal strText As String, ByVal txtNext As Control)
-        txt.Focus()
-        txt.Text = strText
-        txtNext.Focus()
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>A key pressed on the form (its KeyDown handler, as the keyboard with KeyPreview).</summary>
-    Private Shared Sub Key(ByVal frm As Form, ByVal k As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).
-            Invoke(frm, New Object() {New KeyEventArgs(k)})
-    End Sub
-
     ''' <summary>A key the modal form handles itself (Enter picks, Esc cancels).</summary>
     Private Shared Sub CmdKey(ByVal frm As Form, ByVal k As Keys)
         frm.GetType().GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).
             Invoke(frm, New Object() {New Message(), k})
     End Sub
-
-    ''' <summary>Runs act on the next visible modal form of type T (a list, calendar, password dialog or message); the returned timer is disposed when none may come.</summary>
-    Private Shared Function OnNext(Of T As Form)(ByVal act As Action(Of T), Optional ByVal fncSkip As Func(Of T, Boolean) = Nothing) As Timer
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(
-                                     Function(f) f.Visible AndAlso f.Modal AndAlso (fncSkip Is Nothing OrElse Not fncSkip(f)))
-                                 If frm Is Nothing Then Exit Sub
-                                 tmr.Stop()
-                                 tmr.Dispose()
-                                 act(frm)
-                             End Sub
-        tmr.Start()
-        Return tmr
-    End Function
 
     ''' <summary>In the staff list, picks the row of staff lngCd with Enter.</summary>
     Private Shared Sub PickStaff(ByVal frm As frmMASTER_GET.mfrmMASTER_GET, ByVal lngCd As Long)

@@ -8,12 +8,6 @@ Imports Frmプリント範囲
 ''' </summary>
 Public Class FormLookupTests
 
-    ''' <summary>A key pressed on the form (its KeyDown handler, as the keyboard with KeyPreview).</summary>
-    Private Shared Sub Key(ByVal frm As Form, ByVal k As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).
-            Invoke(frm, New Object() {New KeyEventArgs(k)})
-    End Sub
-
     ''' <summary>A mouse click (intClicks 1) or double-click (2) on ctl.</summary>
     Private Shared Sub Click(ByVal ctl As Control, Optional ByVal intClicks As Integer = 1)
         If intClicks = 2 Then
@@ -23,20 +17,6 @@ Public Class FormLookupTests
                 Invoke(ctl, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
         End If
     End Sub
-
-    ''' <summary>Runs act on the next modal form of type T; the returned timer is disposed when none may come.</summary>
-    Private Shared Function OnNext(Of T As Form)(ByVal act As Action(Of T)) As Timer
-        Dim tmr As New Timer With {.Interval = 200}
-        AddHandler tmr.Tick, Sub()
-                                 Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
-                                 If frm Is Nothing Then Exit Sub
-                                 tmr.Stop()
-                                 tmr.Dispose()
-                                 act(frm)
-                             End Sub
-        tmr.Start()
-        Return tmr
-    End Function
 
     Private Shared Function Grid(ByVal frm As Form) As DataGridView
         Return frm.Controls.OfType(Of DataGridView)().First()

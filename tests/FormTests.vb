@@ -9,14 +9,6 @@ Public Class FormTests
 
     Private Const C_MSG16 As String = "開始が終了より大きくなっています。"
 
-    ''' <summary>Types strText into txt and leaves it for txtNext, so the box's LostFocus checks run.</summary>
-    Private Shared Sub Leave(ByVal txt As TextBox, ByVal strText As String, ByVal txtNext As Control)
-        txt.Focus()
-        txt.Text = strText
-        txtNext.Focus()
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>A user's pick of item intIndex in a combo list (SelectionChangeCommitted).</summary>
     Private Shared Sub Pick(ByVal cbo As ComboBox, ByVal intIndex As Integer)
         cbo.SelectedIndex = intIndex
