@@ -46,9 +46,6 @@ Partial Public Class mFrmプリント範囲
     Const C_NOTE_MEI As Integer = 1     '備考を名称欄に表示
     Const C_NOTE_HUYOU As Integer = 2   '備考・名称とも表示不要
     Const C_FLAG_YES As Integer = 1     'グループ表示あり
-    Const C_CHK1 As Integer = 1
-    Const C_CHK2 As Integer = 2
-    Const C_CHK3 As Integer = 3
 
     '大分類から分類・部門を自動設定（To側）
     Private Sub SubDBNRI_To_BUNRI_To()

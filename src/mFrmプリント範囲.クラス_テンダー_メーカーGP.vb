@@ -204,7 +204,7 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 	
 	Private Sub cboクラスFrom_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboクラスFrom.DropDown
-		cboクラスFrom.SetBounds(gudt項目Data(12).mintPosX + C_Left_A, gudt項目Data(12).mintPosY, C_ComboBoxWidth, 20)
+		cboクラスFrom.SetBounds(gudt項目Data(12).mintPosX + C_Left_A, gudt項目Data(12).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		' At most 10 items are shown before the list scrolls.
 		cboクラスFrom.MaxDropDownItems = 10
 	End Sub
@@ -217,7 +217,7 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 	
 	Private Sub cboクラスTo_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboクラスTo.DropDown
-		cboクラスTo.SetBounds(gudt項目Data(12).mintPosX + C_Left_D, gudt項目Data(12).mintPosY, C_ComboBoxWidth, 20)
+		cboクラスTo.SetBounds(gudt項目Data(12).mintPosX + C_Left_D, gudt項目Data(12).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cboクラスTo.MaxDropDownItems = 10
 	End Sub
 	
@@ -430,7 +430,7 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 	
 	Private Sub cboテンダーFrom_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboテンダーFrom.DropDown
-		cboテンダーFrom.SetBounds(gudt項目Data(28).mintPosX + C_Left_A, gudt項目Data(28).mintPosY, C_ComboBoxWidth, 20)
+		cboテンダーFrom.SetBounds(gudt項目Data(28).mintPosX + C_Left_A, gudt項目Data(28).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cboテンダーFrom.MaxDropDownItems = 10
 	End Sub
 	
@@ -441,7 +441,7 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 	
 	Private Sub cboテンダーTo_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboテンダーTo.DropDown
-		cboテンダーTo.SetBounds(gudt項目Data(28).mintPosX + C_Left_D, gudt項目Data(28).mintPosY, C_ComboBoxWidth, 20)
+		cboテンダーTo.SetBounds(gudt項目Data(28).mintPosX + C_Left_D, gudt項目Data(28).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cboテンダーTo.MaxDropDownItems = 10
 	End Sub
 	
@@ -650,7 +650,7 @@ Partial Public Class mFrmプリント範囲
 		If gudt項目Data.Length <= 29 Then
 			Exit Sub
 		End If
-		cboメーカーGPFrom.SetBounds(gudt項目Data(29).mintPosX + C_Left_A, gudt項目Data(29).mintPosY, C_ComboBoxWidth, 20)
+		cboメーカーGPFrom.SetBounds(gudt項目Data(29).mintPosX + C_Left_A, gudt項目Data(29).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cboメーカーGPFrom.MaxDropDownItems = 10
 	End Sub
 	
@@ -667,7 +667,7 @@ Partial Public Class mFrmプリント範囲
 		If gudt項目Data.Length <= 29 Then
 			Exit Sub
 		End If
-		cboメーカーGPto.SetBounds(gudt項目Data(29).mintPosX + C_Left_D, gudt項目Data(29).mintPosY, C_ComboBoxWidth, 20)
+		cboメーカーGPto.SetBounds(gudt項目Data(29).mintPosX + C_Left_D, gudt項目Data(29).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cboメーカーGPto.MaxDropDownItems = 10
 	End Sub
 	

@@ -535,7 +535,7 @@ Partial Public Class mFrmプリント範囲
         With cboサイズFrom
             ' Widens the combo to C_ComboBoxWidth while its list is open. The DropDownClosed
             ' handler shrinks it back to 20x20.
-            .SetBounds(gudt項目Data(18).mintPosX + C_Left_A, gudt項目Data(18).mintPosY, C_ComboBoxWidth, 20)
+            .SetBounds(gudt項目Data(18).mintPosX + C_Left_A, gudt項目Data(18).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
             .MaxDropDownItems = 10
         End With
     End Sub
@@ -553,7 +553,7 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cboサイズTo_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboサイズTo.DropDown
         With cboサイズTo
-            .SetBounds(gudt項目Data(18).mintPosX + C_Left_D, gudt項目Data(18).mintPosY, C_ComboBoxWidth, 20)
+            .SetBounds(gudt項目Data(18).mintPosX + C_Left_D, gudt項目Data(18).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
             .MaxDropDownItems = 10
         End With
     End Sub
@@ -835,7 +835,7 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cboメーカーFrom_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboメーカーFrom.DropDown
         With cboメーカーFrom
-            .SetBounds(gudt項目Data(8).mintPosX + C_Left_A, gudt項目Data(8).mintPosY, C_ComboBoxWidth, 20)
+            .SetBounds(gudt項目Data(8).mintPosX + C_Left_A, gudt項目Data(8).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
             .MaxDropDownItems = 10
         End With
     End Sub
@@ -850,7 +850,7 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cboメーカーTo_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboメーカーTo.DropDown
         With cboメーカーTo
-            .SetBounds(gudt項目Data(8).mintPosX + C_Left_D, gudt項目Data(8).mintPosY, C_ComboBoxWidth, 20)
+            .SetBounds(gudt項目Data(8).mintPosX + C_Left_D, gudt項目Data(8).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
             .MaxDropDownItems = 10
         End With
     End Sub

@@ -127,7 +127,7 @@ Partial Public Class mFrmプリント範囲
         ' positions in that table.
         subGdtbRegmf_To_cboレジ()
         ' The combo is widened to full size while the list is open.
-        cboレジFrom.SetBounds(gudt項目Data(15).mintPosX + C_Left_A, gudt項目Data(15).mintPosY, C_ComboBoxWidth, 20)
+        cboレジFrom.SetBounds(gudt項目Data(15).mintPosX + C_Left_A, gudt項目Data(15).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 
         cboレジFrom.MaxDropDownItems = 10
     End Sub
@@ -149,7 +149,7 @@ Partial Public Class mFrmプリント範囲
         '処理概要：コンボボックス表示
         subgdtbRegmf_Nm_Get条件()
         subGdtbRegmf_To_cboレジ()
-        cboレジTo.SetBounds(gudt項目Data(15).mintPosX + C_Left_D, gudt項目Data(15).mintPosY, C_ComboBoxWidth, 20)
+        cboレジTo.SetBounds(gudt項目Data(15).mintPosX + C_Left_D, gudt項目Data(15).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cboレジTo.MaxDropDownItems = 10
     End Sub
 
@@ -459,7 +459,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo仕入先From_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo仕入先from.DropDown
         '処理概要：コンボボックス表示
 
-        cbo仕入先from.SetBounds(gudt項目Data(7).mintPosX + C_Left_A, gudt項目Data(7).mintPosY, C_ComboBoxWidth, 20)
+        cbo仕入先from.SetBounds(gudt項目Data(7).mintPosX + C_Left_A, gudt項目Data(7).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo仕入先from.MaxDropDownItems = 10
     End Sub
 
@@ -475,7 +475,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo仕入先To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo仕入先To.DropDown
         '処理概要：コンボボックス表示
 
-        cbo仕入先To.SetBounds(gudt項目Data(7).mintPosX + C_Left_D, gudt項目Data(7).mintPosY, C_ComboBoxWidth, 20)
+        cbo仕入先To.SetBounds(gudt項目Data(7).mintPosX + C_Left_D, gudt項目Data(7).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo仕入先To.MaxDropDownItems = 10
     End Sub
 

@@ -198,7 +198,7 @@ Partial Public Class mFrmプリント範囲
         ' While the list is open the combo is widened to C_ComboBoxWidth. On close it shrinks back
         ' to a 20×20 button. From uses offsets C_Left_A and C_Left_B, and To uses C_Left_D and
         ' C_Left_E.
-        cbo分類From.SetBounds((gudt項目Data(5).mintPosX + C_Left_A), gudt項目Data(5).mintPosY, C_ComboBoxWidth, 20)
+        cbo分類From.SetBounds((gudt項目Data(5).mintPosX + C_Left_A), gudt項目Data(5).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo分類From.MaxDropDownItems = 10
 
     End Sub
@@ -228,7 +228,7 @@ Partial Public Class mFrmプリント範囲
     '//========================================================================
     Private Sub cbo分類To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo分類To.DropDown
 
-        cbo分類To.SetBounds((gudt項目Data(5).mintPosX + C_Left_D), gudt項目Data(5).mintPosY, C_ComboBoxWidth, 20)
+        cbo分類To.SetBounds((gudt項目Data(5).mintPosX + C_Left_D), gudt項目Data(5).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo分類To.MaxDropDownItems = 10
 
     End Sub
@@ -590,7 +590,7 @@ Partial Public Class mFrmプリント範囲
         ' contents can differ between openings.
         Call subgdtbSyohn_Nm_Get条件()
         Call subGdtbSyohn_To_cbo商品()
-        Cbo商品From.SetBounds((gudt項目Data(9).mintPosX + C_Left_A), gudt項目Data(9).mintPosY, C_ComboBoxWidth, 20)
+        Cbo商品From.SetBounds((gudt項目Data(9).mintPosX + C_Left_A), gudt項目Data(9).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         Cbo商品From.MaxDropDownItems = 10
 
     End Sub
@@ -616,7 +616,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo商品To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo商品To.DropDown
         Call subgdtbSyohn_Nm_Get条件()
         Call subGdtbSyohn_To_cbo商品()
-        cbo商品To.SetBounds((gudt項目Data(9).mintPosX + C_Left_D), gudt項目Data(9).mintPosY, C_ComboBoxWidth, 20)
+        cbo商品To.SetBounds((gudt項目Data(9).mintPosX + C_Left_D), gudt項目Data(9).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo商品To.MaxDropDownItems = 10
     End Sub
     '//========================================================================

@@ -271,7 +271,7 @@ Partial Public Class mFrmプリント範囲
 
     End Sub
 
-    Private Sub FrmMT0707_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
+    Private Sub Frmプリント範囲_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
 
         If e.KeyCode = Keys.ShiftKey Then
             CntFP.cntsubFP_Disp(1)
@@ -315,7 +315,7 @@ Partial Public Class mFrmプリント範囲
 
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbo年月日４From.SelectedIndexChanged
+    Private Sub cbo年月日４From_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbo年月日４From.SelectedIndexChanged
 
     End Sub
 
@@ -323,7 +323,7 @@ Partial Public Class mFrmプリント範囲
 
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbo店舗１To.SelectedIndexChanged
+    Private Sub cbo店舗１To_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbo店舗１To.SelectedIndexChanged
 
     End Sub
 

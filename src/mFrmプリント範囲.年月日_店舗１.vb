@@ -241,7 +241,7 @@ Partial Public Class mFrmプリント範囲
 
 		' While the list is open, the combo is widened to 202 at its list position. With mintPosX
 		' 100 it sits at 252.
-		cbo店舗１from.SetBounds(gudt項目Data(27).mintPosX + C_Left_A, gudt項目Data(27).mintPosY, C_ComboBoxWidth, 20)
+		cbo店舗１from.SetBounds(gudt項目Data(27).mintPosX + C_Left_A, gudt項目Data(27).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cbo店舗１from.MaxDropDownItems = 10
 	End Sub
 
@@ -253,7 +253,7 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 
 	Private Sub cbo店舗１To_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo店舗１To.DropDown
-		cbo店舗１To.SetBounds(gudt項目Data(27).mintPosX + C_Left_D, gudt項目Data(27).mintPosY, C_ComboBoxWidth, 20)
+		cbo店舗１To.SetBounds(gudt項目Data(27).mintPosX + C_Left_D, gudt項目Data(27).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cbo店舗１To.MaxDropDownItems = 10
 	End Sub
 

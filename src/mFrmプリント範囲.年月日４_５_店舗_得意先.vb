@@ -415,7 +415,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo店舗From_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo店舗From.DropDown
         ' The combo is widened to C_ComboBoxWidth only while its list is open. It shrinks back to
         ' 20 by 20 on close, leaving only its button beside the text box.
-        cbo店舗From.SetBounds(gudt項目Data(1).mintPosX + C_Left_A, gudt項目Data(1).mintPosY, C_ComboBoxWidth, 20)
+        cbo店舗From.SetBounds(gudt項目Data(1).mintPosX + C_Left_A, gudt項目Data(1).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo店舗From.MaxDropDownItems = 10
     End Sub
 #End Region
@@ -434,7 +434,7 @@ Partial Public Class mFrmプリント範囲
 #Region "店舗１コンボリストサイズセット（Toドロップダウンオープン時）"
 
     Private Sub cbo店舗To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo店舗To.DropDown
-        cbo店舗To.SetBounds(gudt項目Data(1).mintPosX + C_Left_D, gudt項目Data(1).mintPosY, C_ComboBoxWidth, 20)
+        cbo店舗To.SetBounds(gudt項目Data(1).mintPosX + C_Left_D, gudt項目Data(1).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo店舗To.MaxDropDownItems = 10
     End Sub
 #End Region
@@ -786,7 +786,7 @@ Partial Public Class mFrmプリント範囲
 
 #Region "得意先コンボリストサイズセット（Fromドロップダウンオープン時）"
     Private Sub cbo得意先From_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo得意先From.DropDown
-        cbo得意先From.SetBounds(gudt項目Data(10).mintPosX + C_Left_A, gudt項目Data(10).mintPosY, C_ComboBoxWidth, 20)
+        cbo得意先From.SetBounds(gudt項目Data(10).mintPosX + C_Left_A, gudt項目Data(10).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo得意先From.MaxDropDownItems = 10
     End Sub
 #End Region
@@ -804,7 +804,7 @@ Partial Public Class mFrmプリント範囲
 #Region "得意先コンボリストサイズセット（Toドロップダウンオープン時）"
 
     Private Sub cbo得意先To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo得意先to.DropDown
-        cbo得意先to.SetBounds(gudt項目Data(10).mintPosX + C_Left_D, gudt項目Data(10).mintPosY, C_ComboBoxWidth, 20)
+        cbo得意先to.SetBounds(gudt項目Data(10).mintPosX + C_Left_D, gudt項目Data(10).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo得意先to.MaxDropDownItems = 10
     End Sub
 #End Region

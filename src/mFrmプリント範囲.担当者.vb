@@ -138,7 +138,7 @@ Partial Public Class mFrmプリント範囲
 	Private Sub cbo担当者From_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo担当者From.DropDown
 		' The list opens wider and further left. For From it spans PosX+152 to PosX+354 open and
 		' PosX+335 to PosX+355 closed, so the right edge stays in about the same place.
-		cbo担当者From.SetBounds(gudt項目Data(11).mintPosX + C_Left_A, gudt項目Data(11).mintPosY, C_ComboBoxWidth, 20)
+		cbo担当者From.SetBounds(gudt項目Data(11).mintPosX + C_Left_A, gudt項目Data(11).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cbo担当者From.MaxDropDownItems = 10
 	End Sub
 
@@ -150,7 +150,7 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 
 	Private Sub cbo担当者To_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo担当者To.DropDown
-		cbo担当者To.SetBounds(gudt項目Data(11).mintPosX + C_Left_D, gudt項目Data(11).mintPosY, C_ComboBoxWidth, 20)
+		cbo担当者To.SetBounds(gudt項目Data(11).mintPosX + C_Left_D, gudt項目Data(11).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cbo担当者To.MaxDropDownItems = 10
 	End Sub
 

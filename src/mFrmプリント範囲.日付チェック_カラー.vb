@@ -599,7 +599,7 @@ fncColor_Nm_Get_Exit:
 
         ' While open, the list is widened to 202 and moved left so its right edge stays near the
         ' closed button. From opens at X+152, 152+202 = X+354; it closes at X+335, 335+20 = X+355.
-        cboカラーFrom.SetBounds(gudt項目Data(17).mintPosX + C_Left_A, gudt項目Data(17).mintPosY, C_ComboBoxWidth, 20)
+        cboカラーFrom.SetBounds(gudt項目Data(17).mintPosX + C_Left_A, gudt項目Data(17).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cboカラーFrom.MaxDropDownItems = 10
 
     End Sub
@@ -620,7 +620,7 @@ fncColor_Nm_Get_Exit:
 
         ' Same layout for the To list: it opens at X+387, 387+202 = X+589; it closes at X+570,
         ' 570+20 = X+590.
-        cboカラーto.SetBounds(gudt項目Data(17).mintPosX + C_Left_D, gudt項目Data(17).mintPosY, C_ComboBoxWidth, 20)
+        cboカラーto.SetBounds(gudt項目Data(17).mintPosX + C_Left_D, gudt項目Data(17).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cboカラーto.MaxDropDownItems = 10
 
     End Sub

@@ -2076,7 +2076,7 @@ NextI:
         Next
 
         'チェックボックス項目の表示
-        With gudtチェックボックス項目Data(C_CHK1)
+        With gudtチェックボックス項目Data(C_チェック1)
             ' A group is filled only when its mintFlag equals C_FLAG_YES. The controls of a group
             ' that is switched off are neither hidden nor cleared here.
             If .mintFlag = C_FLAG_YES Then
@@ -2149,9 +2149,9 @@ NextI:
             ' from the table always take effect on the group box.
             gbox_chk_1.SetBounds(.mintLocationX, .mintLocationY, .mintSizeWidth, .mintSizeHeight)
         End With
-        ' The second group is read without a length check, so the array must reach index C_CHK2,
+        ' The second group is read without a length check, so the array must reach index C_チェック2,
         ' or this line throws.
-        With gudtチェックボックス項目Data(C_CHK2)
+        With gudtチェックボックス項目Data(C_チェック2)
             If .mintFlag = C_FLAG_YES Then
                 'ダウンロードプリント
                 gbox_chk_2.Visible = True
@@ -2219,7 +2219,7 @@ NextI:
         ' The third checkbox group is read only when the array has exactly four elements. With
         ' three elements, or with more than four, it is skipped and gbox_chk_3 is left as it was.
         If gudtチェックボックス項目Data.Length = 4 Then
-            With gudtチェックボックス項目Data(C_CHK3)
+            With gudtチェックボックス項目Data(C_チェック3)
                 If .mintFlag = C_FLAG_YES Then
                     'ダウンロードプリント
                     gbox_chk_3.Visible = True
@@ -2286,9 +2286,9 @@ NextI:
             End With
         End If
 
-        ' The radio groups use the same C_CHK1 to C_CHK3 indexes as the checkbox groups, but read
+        ' The radio groups use the same indexes 1 to 3 (C_ラジオ1 to C_ラジオ3) as the checkbox groups, but read
         ' their own table.
-        With gudtラジオボックス項目Data(C_CHK1)
+        With gudtラジオボックス項目Data(C_ラジオ1)
             If .mintFlag = C_FLAG_YES Then
                 'ダウンロードプリント
                 gbox_rbn_1.Visible = True
@@ -2358,7 +2358,7 @@ NextI:
             gbox_rbn_1.SetBounds(.mintLocationX, .mintLocationY, .mintSizeWidth, .mintSizeHeight)
         End With
 
-        With gudtラジオボックス項目Data(C_CHK2)
+        With gudtラジオボックス項目Data(C_ラジオ2)
             If .mintFlag = C_FLAG_YES Then
                 'ダウンロードプリント
                 gbox_rbn_2.Visible = True
@@ -2431,7 +2431,7 @@ NextI:
         ' This follows the same length rule as the checkboxes: the third radio group is read only
         ' when the array has exactly four elements.
         If gudtラジオボックス項目Data.Length = 4 Then
-            With gudtラジオボックス項目Data(C_CHK3)
+            With gudtラジオボックス項目Data(C_ラジオ3)
                 If .mintFlag = C_FLAG_YES Then
                     'ダウンロードプリント
                     gbox_rbn_3.Visible = True

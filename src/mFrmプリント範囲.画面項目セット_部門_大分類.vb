@@ -26,7 +26,7 @@ Partial Public Class mFrmプリント範囲
                 lbl店舗NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
                 ' The single name label spans 438 across the space the From/To controls used.
                 lbl店舗NmFrom.Width = 438
-                lbl店舗NmFrom.Height = C_カラー名称T
+                lbl店舗NmFrom.Height = 50
                 lbl店舗NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
 
                 lbl店舗NmFrom.Visible = True
@@ -53,7 +53,7 @@ Partial Public Class mFrmプリント範囲
                 lbl店舗１NmFrom.Top = .ElementAt(intIndex).mintPosY
                 lbl店舗１NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
                 lbl店舗１NmFrom.Width = 438
-                lbl店舗１NmFrom.Height = C_カラー名称T
+                lbl店舗１NmFrom.Height = 50
                 lbl店舗１NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
 
                 lbl店舗１NmFrom.Visible = True
@@ -82,7 +82,7 @@ Partial Public Class mFrmプリント範囲
             lbl部門NmFrom.Top = .ElementAt(intIndex).mintPosY
             lbl部門NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl部門NmFrom.Width = 438
-            lbl部門NmFrom.Height = C_カラー名称T
+            lbl部門NmFrom.Height = 50
             lbl部門NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
             lbl部門NmFrom.Visible = True
 
@@ -106,7 +106,7 @@ Partial Public Class mFrmプリント範囲
             lbl仕入先NmFrom.Top = .ElementAt(intIndex).mintPosY
             lbl仕入先NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl仕入先NmFrom.Width = 438
-            lbl仕入先NmFrom.Height = C_カラー名称T
+            lbl仕入先NmFrom.Height = 50
             lbl仕入先NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
             lbl仕入先NmFrom.Visible = True
 
@@ -131,7 +131,7 @@ Partial Public Class mFrmプリント範囲
             lblメーカーNmFrom.Top = .ElementAt(intIndex).mintPosY
             lblメーカーNmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lblメーカーNmFrom.Width = 438
-            lblメーカーNmFrom.Height = C_カラー名称T
+            lblメーカーNmFrom.Height = 50
             lblメーカーNmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
             lblメーカーNmFrom.Visible = True
 
@@ -155,7 +155,7 @@ Partial Public Class mFrmプリント範囲
             lbl季節NmFrom.Top = .ElementAt(intIndex).mintPosY
             lbl季節NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl季節NmFrom.Width = 438
-            lbl季節NmFrom.Height = C_カラー名称T
+            lbl季節NmFrom.Height = 50
             lbl季節NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
             lbl季節NmFrom.Visible = True
 
@@ -181,7 +181,7 @@ Partial Public Class mFrmプリント範囲
             lbl得意先NmFrom.Top = .ElementAt(intIndex).mintPosY
             lbl得意先NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl得意先NmFrom.Width = 438
-            lbl得意先NmFrom.Height = C_カラー名称T
+            lbl得意先NmFrom.Height = 50
             lbl得意先NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
             lbl得意先NmFrom.Visible = True
 
@@ -205,7 +205,7 @@ Partial Public Class mFrmプリント範囲
             lbl担当者NmFrom.Top = .ElementAt(intIndex).mintPosY
             lbl担当者NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl担当者NmFrom.Width = 438
-            lbl担当者NmFrom.Height = C_カラー名称T
+            lbl担当者NmFrom.Height = 50
             lbl担当者NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
             lbl担当者NmFrom.Visible = True
 
@@ -229,7 +229,7 @@ Partial Public Class mFrmプリント範囲
             lbl品番NmFrom.Top = .ElementAt(intIndex).mintPosY
             lbl品番NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl品番NmFrom.Width = 438
-            lbl品番NmFrom.Height = C_カラー名称T
+            lbl品番NmFrom.Height = 50
             lbl品番NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
             lbl品番NmFrom.Visible = True
 
@@ -253,7 +253,7 @@ Partial Public Class mFrmプリント範囲
             lblレジNmFrom.Top = .ElementAt(intIndex).mintPosY
             lblレジNmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lblレジNmFrom.Width = 438
-            lblレジNmFrom.Height = C_カラー名称T
+            lblレジNmFrom.Height = 50
             lblレジNmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
             lblレジNmFrom.Visible = True
 
@@ -277,7 +277,7 @@ Partial Public Class mFrmプリント範囲
             lbl商品NmFrom.Top = .ElementAt(intIndex).mintPosY
             lbl商品NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lbl商品NmFrom.Width = 438
-            lbl商品NmFrom.Height = C_カラー名称T
+            lbl商品NmFrom.Height = 50
             lbl商品NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
             lbl商品NmFrom.Visible = True
 
@@ -301,7 +301,7 @@ Partial Public Class mFrmプリント範囲
             lblテンダーNmFrom.Top = .ElementAt(intIndex).mintPosY
             lblテンダーNmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
             lblテンダーNmFrom.Width = 438
-            lblテンダーNmFrom.Height = C_カラー名称T
+            lblテンダーNmFrom.Height = 50
             lblテンダーNmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
             lblテンダーNmFrom.Visible = True
 
@@ -464,7 +464,7 @@ Partial Public Class mFrmプリント範囲
 
         ' While the list is open, the combo is widened to C_ComboBoxWidth at offset C_Left_A. On
         ' close it shrinks back to a 20x20 button at C_Left_B.
-        cbo部門From.SetBounds(gudt項目Data(6).mintPosX + C_Left_A, gudt項目Data(6).mintPosY, C_ComboBoxWidth, 20)
+        cbo部門From.SetBounds(gudt項目Data(6).mintPosX + C_Left_A, gudt項目Data(6).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo部門From.MaxDropDownItems = 10   'ドロップダウンリスト行数セット
 
     End Sub
@@ -482,7 +482,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo部門To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo部門To.DropDown
 
         ' The To combo uses offsets C_Left_D and C_Left_E, keeping it clear of the From controls.
-        cbo部門To.SetBounds(gudt項目Data(6).mintPosX + C_Left_D, gudt項目Data(6).mintPosY, C_ComboBoxWidth, 20)
+        cbo部門To.SetBounds(gudt項目Data(6).mintPosX + C_Left_D, gudt項目Data(6).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo部門To.MaxDropDownItems = 10
 
 
@@ -750,7 +750,7 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cbo大分類From_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo大分類From.DropDown
 
-        cbo大分類From.SetBounds(gudt項目Data(4).mintPosX + C_Left_A, gudt項目Data(4).mintPosY, C_ComboBoxWidth, 20)
+        cbo大分類From.SetBounds(gudt項目Data(4).mintPosX + C_Left_A, gudt項目Data(4).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo大分類From.MaxDropDownItems = 10   'ドロップダウンリスト行数セット
 
     End Sub
@@ -767,7 +767,7 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cbo大分類To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo大分類To.DropDown
 
-        cbo大分類To.SetBounds(gudt項目Data(4).mintPosX + C_Left_D, gudt項目Data(4).mintPosY, C_ComboBoxWidth, 20)
+        cbo大分類To.SetBounds(gudt項目Data(4).mintPosX + C_Left_D, gudt項目Data(4).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo大分類To.MaxDropDownItems = 10
 
 

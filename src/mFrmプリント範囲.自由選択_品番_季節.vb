@@ -659,7 +659,7 @@ Partial Public Class mFrmプリント範囲
 
         ' While the list is open the combo is widened to C_ComboBoxWidth; on close it shrinks back
         ' to a 20x20 button at its own offset.
-        Me.cbo季節From.SetBounds(gudt項目Data(19).mintPosX + C_Left_A, gudt項目Data(19).mintPosY, C_ComboBoxWidth, 20)
+        Me.cbo季節From.SetBounds(gudt項目Data(19).mintPosX + C_Left_A, gudt項目Data(19).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         Me.cbo季節From.MaxDropDownItems = 10
 
     End Sub
@@ -676,7 +676,7 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cbo季節To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo季節To.DropDown
 
-        Me.cbo季節To.SetBounds(gudt項目Data(19).mintPosX + C_Left_D, gudt項目Data(19).mintPosY, C_ComboBoxWidth, 20)
+        Me.cbo季節To.SetBounds(gudt項目Data(19).mintPosX + C_Left_D, gudt項目Data(19).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         Me.cbo季節To.MaxDropDownItems = 10
 
     End Sub
