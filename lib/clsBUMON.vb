@@ -3,13 +3,6 @@ Imports clsMaster
 
 Namespace clsBUMON
 
-    ''' <summary>部門マスター（BUMON）の１行</summary>
-    Public Structure udtClsBumon
-        Public mintKAISYA As Integer        '会社
-        Public mintCD As Integer            '部門コード
-        Public mstrNM As String             '部門名
-    End Structure
-
     ''' <summary>部門データクラス</summary>
     Public Class mclsBUMON
 

@@ -3,13 +3,6 @@ Imports clsMaster
 
 Namespace clsBUNRI
 
-    ''' <summary>分類マスター（BUNRI）の１行</summary>
-    Public Structure udtClsBunri
-        Public mintKAISYA As Integer        '会社
-        Public mintCD As Integer            '分類コード
-        Public mstrNM As String             '分類名
-    End Structure
-
     ''' <summary>分類データクラス</summary>
     Public Class mclsBUNRI
 

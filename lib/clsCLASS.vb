@@ -3,13 +3,6 @@ Imports clsMaster
 
 Namespace clsCLASS
 
-    ''' <summary>クラスマスター（CLASS）の１行</summary>
-    Public Structure udtClsClass
-        Public mintKAISYA As Integer        '会社
-        Public mintCD As Integer            'クラスコード
-        Public mstrNM As String             'クラス名
-    End Structure
-
     ''' <summary>クラスマスタークラス</summary>
     Public Class mclsCLASS
 

@@ -3,13 +3,6 @@ Imports clsMaster
 
 Namespace clsDBNRI
 
-    ''' <summary>大分類マスター（DBNRI）の１行</summary>
-    Public Structure udtClsDbnri
-        Public mintKAISYA As Integer        '会社
-        Public mintCD As Integer            '大分類コード
-        Public mstrNM As String             '大分類名
-    End Structure
-
     ''' <summary>大分類データクラス</summary>
     Public Class mclsDBNRI
 

@@ -3,13 +3,6 @@ Imports clsMaster
 
 Namespace clsMAKER
 
-    ''' <summary>メーカーマスター（MAKER）の１行</summary>
-    Public Structure udtClsMaker
-        Public mintKAISYA As Integer        '会社
-        Public mintCD As Integer            'メーカーコード
-        Public mstrNM As String             'メーカー名
-    End Structure
-
     ''' <summary>メーカーデータクラス</summary>
     Public Class mclsMAKER
 

@@ -3,13 +3,6 @@ Imports clsMaster
 
 Namespace clsSIIRE
 
-    ''' <summary>仕入先マスター（SIIRE）の１行</summary>
-    Public Structure udtClsSiire
-        Public mintKAISYA As Integer        '会社
-        Public mintCD As Integer            '仕入先コード
-        Public mstrNM As String             '仕入先名
-    End Structure
-
     ''' <summary>仕入先データクラス</summary>
     Public Class mclsSIIRE
 

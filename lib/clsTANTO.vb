@@ -3,13 +3,6 @@ Imports clsMaster
 
 Namespace clsTANTO
 
-    ''' <summary>担当者マスター（TANTO）の１行</summary>
-    Public Structure udtClsTanto
-        Public mintKAISYA As Integer        '会社
-        Public mlngCD As Long               '担当者コード
-        Public mstrNM As String             '担当者名
-    End Structure
-
     ''' <summary>担当者データクラス</summary>
     Public Class mclsTANTO
 

@@ -3,13 +3,6 @@ Imports clsMaster
 
 Namespace clsTENPO
 
-    ''' <summary>店舗マスター（TENPO）の１行</summary>
-    Public Structure udtClsTenpo
-        Public mintKAISYA As Integer        '会社
-        Public mintCD As Integer            '店舗コード
-        Public mstrNM As String             '店舗名
-    End Structure
-
     ''' <summary>店舗データクラス</summary>
     Public Class mclsTENPO
 

@@ -15,8 +15,6 @@ Imports clsSYOHN
 Imports clsKMF
 Imports clsCLASS
 Imports clsSNAME
-Imports cls共通処理.cls共通処理
-Imports Frmプリント範囲.mMaster_Get
 Imports clsTENPO_SCD   'V5.7.0 ADD
 
 Partial Public Class mFrmプリント範囲

@@ -1,5 +1,4 @@
 Imports ORACLE.DataAccess.Client
-Imports ORACLE.DataAccess.Types
 Imports Microsoft
 
 Partial Public Class mFrmプリント範囲
@@ -123,10 +122,6 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub subGetTenpoNM()
 
-        Dim udtClsTenpo As New clsTENPO.udtClsTenpo
-        Dim dtblTenpoName As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         ' The CD column is the primary key, so lookups can use Rows.Find by code and duplicate
@@ -158,10 +153,6 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub subGetDbnriNM()
 
-        Dim udtClsDbnri As New clsDBNRI.udtClsDbnri
-        Dim dtblNameMast As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbDbnri.Columns.Add("CD", GetType(Integer))
@@ -177,10 +168,6 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub subGetBunriNM()
 
-        Dim udtClsBunri As New clsBUNRI.udtClsBunri
-        Dim dtblNameMast As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbBunri.Columns.Add("CD", GetType(Integer))
@@ -196,10 +183,6 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub subGetBumonNM()
 
-        Dim udtClsBumon As New clsBUMON.udtClsBumon
-        Dim dtblNameMast As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbBumon.Columns.Add("CD", GetType(Integer))
@@ -215,10 +198,6 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub subGetSiireNM()
 
-        Dim udtClsSiire As New clsSIIRE.udtClsSiire
-        Dim dtblSiire As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbSiire.Columns.Add("CD", GetType(Integer))
@@ -238,10 +217,6 @@ Partial Public Class mFrmプリント範囲
     End Sub
 
     Private Sub subGetMakerNM()
-        Dim udtClsMAKER As New clsMAKER.udtClsMaker
-        Dim dtblMakerName As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbMaker.Columns.Add("CD", GetType(Integer))
@@ -256,10 +231,6 @@ Partial Public Class mFrmプリント範囲
     End Sub
 
     Private Sub subGetTantoNM()
-        Dim udtClsTanto As New clsTANTO.udtClsTanto
-        Dim dtblTantoName As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         ' Staff codes use a Long key, unlike the Integer keys of most other lists, so Find must be
@@ -282,9 +253,6 @@ Partial Public Class mFrmプリント範囲
     ''' subgdtbSyohn_Nm_Get条件.
     ''' </summary>
     Private Sub subGetSyohnNM()
-        Dim dtblSyohnName As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbSyohn.Columns.Add("CD", GetType(Long))
@@ -381,9 +349,6 @@ Partial Public Class mFrmプリント範囲
 #Region "商品マスタ名称取得関数"
     Private Sub subGetKmfNM()
 
-        Dim dtblKmfName As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         ' The key is Long here, as in the product table.
@@ -412,10 +377,6 @@ Partial Public Class mFrmプリント範囲
 
 #Region "クラスマスタ名称取得関数"
     Private Sub subGetclassNM()
-        Dim udtClsclass As New clsCLASS.udtClsClass
-        Dim dtblclassName As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbClass.Columns.Add("CD", GetType(Integer))
@@ -435,9 +396,6 @@ Partial Public Class mFrmプリント範囲
     ''' subgdtbRegmf_Nm_Get条件.
     ''' </summary>
     Private Sub subGetRegmfNM()
-        Dim dtblRegmfName As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbRegmf.Columns.Add("CD", GetType(Integer))
@@ -485,10 +443,6 @@ Partial Public Class mFrmプリント範囲
 
 #Region "カラーマスタ名称取得関数"
     Private Sub subGetColorNM()
-        Dim udtClsColor As New clsSNAME.udtClsSname
-        Dim dtblColorName As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbColor.Columns.Add("CD", GetType(Integer))
@@ -513,10 +467,6 @@ Partial Public Class mFrmプリント範囲
 
 #Region "サイズマスタ名称取得関数"
     Private Sub subGetsizeNM()
-        Dim udtClsSize As New clsSNAME.udtClsSname
-        Dim dtblSizeName As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbSize.Columns.Add("CD", GetType(Integer))
@@ -537,10 +487,6 @@ Partial Public Class mFrmプリント範囲
 
 #Region "季節マスタ名称取得関数"
     Private Sub subGetkisetuNM()
-        Dim udtClsKisetu As New clsSNAME.udtClsSname
-        Dim dtblKisetuName As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbKisetu.Columns.Add("CD", GetType(Integer))
@@ -562,10 +508,6 @@ Partial Public Class mFrmプリント範囲
 
 #Region "テンダーマスタ名称取得関数"
     Private Sub subGetTenderNM()
-        Dim udtClsClass As New clsSNAME.udtClsSname
-        Dim dtblTenderName As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         ' gudt項目Data(28) is read below, so this runs only when the array has more than 28 entries.
@@ -595,10 +537,6 @@ Partial Public Class mFrmプリント範囲
     ''' 29 is read without a length check.
     ''' </summary>
     Private Sub subGetMakerGpNM()
-        Dim udtClsClass As New clsSNAME.udtClsSname
-        Dim dtblNameMast As DataTable
-        Dim strJPNM As String = ""
-        Dim intCnt As Long
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
         arrDtclmPrimaryKey(0) = gdtbMakerGp.Columns.Add("CD", GetType(Integer))

@@ -1,8 +1,5 @@
-Imports FrmMCalendar.FrmMCalendar
 Imports clsCommDB
-Imports Frmプリント範囲.clsMath_Helper
 Imports System.Runtime.CompilerServices
-Imports Frmプリント範囲.clsCM
 
 
 Partial Public Class mFrmプリント範囲
