@@ -79,7 +79,7 @@ Partial Public Class mFrmプリント範囲
             If intIdx = 10 Then
                 ' The list is narrowed by the department range only when item 6 is on. Otherwise
                 ' the cleared condition stays and the list is not narrowed.
-                If gudt項目Data(6).mintFlag = 1 Then
+                If gudt項目Data(C_部門).mintFlag = 1 Then
                     .mblnInCond1_Flag = True
                     ' The label is used as the condition name with its asterisks removed.
                     .mstrInCond1_Name = Replace(lbl部門.Text, "*", "")
@@ -119,7 +119,7 @@ Partial Public Class mFrmプリント範囲
                             End With
                         Else
                             '選択ヘルプ
-                            If gudt項目Data(5).mintFlag = 0 Then
+                            If gudt項目Data(C_分類).mintFlag = 0 Then
                                 .mblnInCond1_Flag = False
                                 .mlngInCond1_From = 0
                                 ' With item 5 off, the full range 0 to 9999 is passed and the
@@ -138,7 +138,7 @@ Partial Public Class mFrmプリント範囲
                             End If
 
                             '2008/02/23 変更style Add start
-                            If gudt項目Data(6).mintFlag = 0 Then
+                            If gudt項目Data(C_部門).mintFlag = 0 Then
                                 .mblnInCond2_Flag = False
                                 .mlngInCond2_From = 0
                                 .mlngInCond2_To = 9999
@@ -175,7 +175,7 @@ Partial Public Class mFrmプリント範囲
                                 .mintInTenpo = txt店舗From.Text
                             End With
                         Else
-                            If gudt項目Data(5).mintFlag = 0 Then
+                            If gudt項目Data(C_分類).mintFlag = 0 Then
                                 .mblnInCond1_Flag = False
                                 .mlngInCond1_From = 0
                                 .mlngInCond1_To = 9999
@@ -192,7 +192,7 @@ Partial Public Class mFrmプリント範囲
                             End If
 
                             '2008/02/23 変更style Add start
-                            If gudt項目Data(6).mintFlag = 0 Then
+                            If gudt項目Data(C_部門).mintFlag = 0 Then
                                 .mblnInCond2_Flag = False
                                 .mlngInCond2_From = 0
                                 .mlngInCond2_To = 9999
@@ -252,15 +252,15 @@ Partial Public Class mFrmプリント範囲
                     gFrmMT2_Syohn_Get.ShowDialog()
                     If gFrmMT2_Syohn_Get.mblnOutFlag = True Then
                         Select Case mintTag
-                            Case 17
+                            Case C_商品F
                                 txt商品From.Text = Format(gFrmMT2_Syohn_Get.mlngOutCD, "#############0")
                                 lbl商品NmFrom.Text = gFrmMT2_Syohn_Get.mstrOutNM
-                                If gudt項目Data(9).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_商品).mintCopyFlag = 1 Then
                                     txt商品To.Text = txt商品From.Text
                                     lbl商品NmTo.Text = lbl商品NmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 18
+                            Case C_商品T
                                 txt商品To.Text = Format(gFrmMT2_Syohn_Get.mlngOutCD, "#############0")
                                 lbl商品NmTo.Text = gFrmMT2_Syohn_Get.mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
@@ -275,7 +275,7 @@ Partial Public Class mFrmプリント範囲
                     If intIdx = 5 Then
                         ' This runs after the earlier blocks, so for list 5 it replaces any first
                         ' condition they set. It narrows by the 分類 range only when item 5 is on.
-                        If gudt項目Data(5).mintFlag = 1 Then
+                        If gudt項目Data(C_分類).mintFlag = 1 Then
                             .mblnInCond1_Flag = True
                             .mstrInCond1_Name = Replace(lbl分類.Text, "*", "")
                             If txt分類To.Visible = False Then
@@ -296,7 +296,7 @@ Partial Public Class mFrmプリント範囲
                             .mstrInCond1_Name = ""
                             .mlngInCond1_From = 0
                             .mlngInCond1_To = 9999
-                        ElseIf gudt項目Data(4).mintFlag = 1 Then
+                        ElseIf gudt項目Data(C_大分).mintFlag = 1 Then
                             .mblnInCond1_Flag = True
                             .mstrInCond1_Name = Replace(lbl大分類.Text, "*", "")
 
@@ -324,149 +324,149 @@ Partial Public Class mFrmプリント範囲
                             ' copied to the matching To code and name when that item's
                             ' mintCopyFlag is 1. A To pick never touches From. A tag with no case
                             ' writes nothing.
-                            Case 1
+                            Case C_店舗F
                                 ' The format pads nothing and only forces one digit, so 0 shows as
                                 ' "0" and 42 as "42". The number of # marks does not cut off
                                 ' longer codes.
                                 txt店舗From.Text = Format(.mlngOutCD, "####0")
                                 lbl店舗NmFrom.Text = .mstrOutNM
-                                If gudt項目Data(1).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_店舗).mintCopyFlag = 1 Then
                                     txt店舗To.Text = txt店舗From.Text
                                     lbl店舗NmTo.Text = lbl店舗NmFrom.Text
                                 End If
                                 ' Focus moves forward to the next tab stop, wrapping past the last
                                 ' control, so entry can continue right after a pick.
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 2
+                            Case C_店舗T
                                 txt店舗To.Text = Format(.mlngOutCD, "####0")
                                 lbl店舗NmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 7
+                            Case C_大分F
                                 txt大分類From.Text = Format(.mlngOutCD, "####0")
                                 lbl大分類NmFrom.Text = .mstrOutNM
-                                If gudt項目Data(4).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_大分).mintCopyFlag = 1 Then
                                     txt大分類To.Text = txt大分類From.Text
                                     lbl大分類NmTo.Text = lbl大分類NmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 8
+                            Case C_大分T
                                 txt大分類To.Text = Format(.mlngOutCD, "####0")
                                 lbl大分類NmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 9
+                            Case C_分類F
                                 txt分類From.Text = Format(.mlngOutCD, "####0")
                                 lbl分類NmFrom.Text = .mstrOutNM
-                                If gudt項目Data(5).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_分類).mintCopyFlag = 1 Then
                                     txt分類To.Text = txt分類From.Text
                                     lbl分類NmTo.Text = lbl分類NmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 10
+                            Case C_分類T
                                 txt分類To.Text = Format(.mlngOutCD, "####0")
                                 lbl分類NmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 11
+                            Case C_部門F
                                 txt部門From.Text = Format(.mlngOutCD, "####0")
                                 lbl部門NmFrom.Text = .mstrOutNM
-                                If gudt項目Data(6).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_部門).mintCopyFlag = 1 Then
                                     txt部門To.Text = txt部門From.Text
                                     lbl部門NmTo.Text = lbl部門NmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 12
+                            Case C_部門T
                                 txt部門To.Text = Format(.mlngOutCD, "####0")
                                 lbl部門NmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 13
+                            Case C_仕入先F
                                 txt仕入先From.Text = Format(.mlngOutCD, "######0")
                                 lbl仕入先NmFrom.Text = .mstrOutNM
-                                If gudt項目Data(7).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_仕入先).mintCopyFlag = 1 Then
                                     txt仕入先To.Text = txt仕入先From.Text
                                     lbl仕入先NmTo.Text = lbl仕入先NmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 14
+                            Case C_仕入先T
                                 txt仕入先To.Text = Format(.mlngOutCD, "######0")
                                 lbl仕入先NmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 15
+                            Case C_メーカーF
                                 txtメーカーFrom.Text = Format(.mlngOutCD, "#########0")
                                 lblメーカーNmFrom.Text = .mstrOutNM
-                                If gudt項目Data(8).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_メーカー).mintCopyFlag = 1 Then
                                     txtメーカーTo.Text = txtメーカーFrom.Text
                                     lblメーカーNmTo.Text = lblメーカーNmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 16
+                            Case C_メーカーT
                                 txtメーカーTo.Text = Format(.mlngOutCD, "#########0")
                                 lblメーカーNmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 17
+                            Case C_商品F
                                 txt商品From.Text = Format(.mlngOutCD, "#############0")
                                 lbl商品NmFrom.Text = .mstrOutNM
-                                If gudt項目Data(9).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_商品).mintCopyFlag = 1 Then
                                     txt商品To.Text = txt商品From.Text
                                     lbl商品NmTo.Text = lbl商品NmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 18
+                            Case C_商品T
                                 txt商品To.Text = Format(.mlngOutCD, "#############0")
                                 lbl商品NmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 19
+                            Case C_得意先F
                                 txt得意先From.Text = Format(.mlngOutCD, "#############0")
                                 lbl得意先NmFrom.Text = .mstrOutNM
-                                If gudt項目Data(10).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_得意先).mintCopyFlag = 1 Then
                                     txt得意先To.Text = txt得意先From.Text
                                     lbl得意先NmTo.Text = lbl得意先NmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 20
+                            Case C_得意先T
                                 txt得意先To.Text = Format(.mlngOutCD, "#############0")
                                 lbl得意先NmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 21
+                            Case C_担当者F
                                 txt担当者From.Text = Format(.mlngOutCD, "#############0")
                                 lbl担当者NmFrom.Text = .mstrOutNM
-                                If gudt項目Data(11).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_担当者).mintCopyFlag = 1 Then
                                     txt担当者To.Text = txt担当者From.Text
                                     lbl担当者NmTo.Text = lbl担当者NmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 22
+                            Case C_担当者T
                                 txt担当者To.Text = Format(.mlngOutCD, "#############0")
                                 lbl担当者NmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
                             '2005/08/17 Add start
-                            Case 23
+                            Case C_クラスF
                                 txtクラスFrom.Text = Format(.mlngOutCD, "####0")
                                 lblクラスNmFrom.Text = .mstrOutNM
-                                If gudt項目Data(12).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_クラス).mintCopyFlag = 1 Then
                                     txtクラスTo.Text = txtクラスFrom.Text
                                     lblクラスNmTo.Text = lblクラスNmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 24
+                            Case C_クラスT
                                 txtクラスTo.Text = Format(.mlngOutCD, "####0")
                                 lblクラスNmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
                             '2005/08/17 Add end
                             '2006/07/15 Add Start
-                            Case 29
+                            Case C_レジF
                                 txtレジFrom.Text = Format(.mlngOutCD, "####0")
                                 lblレジNmFrom.Text = .mstrOutNM
-                                If gudt項目Data(15).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_レジ).mintCopyFlag = 1 Then
                                     txtレジTo.Text = txtレジFrom.Text
                                     lblレジNmTo.Text = lblレジNmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 30
+                            Case C_レジT
                                 txtレジTo.Text = Format(.mlngOutCD, "####0")
                                 lblレジNmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
                             '2006/07/15 Add End
 
-                            Case 31
+                            Case C_品番F
                                 '2004/09/03 Add -------------------------
                                 ' 2005/01/06 Upd Start ----------------------------
                                 If gintMakerSiire = 1 Then
@@ -483,14 +483,14 @@ Partial Public Class mFrmプリント範囲
                                 lbl品番NmFrom.Text = .mstrOutNM
                                 ' Only the 品番 code and name are copied to To. The supplier or
                                 ' maker To field is left as it was.
-                                If gudt項目Data(16).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_品番).mintCopyFlag = 1 Then
                                     txt品番to.Text = txt品番From.Text
                                     lbl品番NmTo.Text = lbl品番NmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
                                 '2004/09/03 Add -------------------------
 
-                            Case 32
+                            Case C_品番T
                                 '2004/09/03 Add -------------------------
                                 ' 2005/01/06 Upd Start -----------------------------------
                                 If gintMakerSiire = 1 Then
@@ -505,88 +505,88 @@ Partial Public Class mFrmプリント範囲
                                 lbl品番NmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-                            Case 33
+                            Case C_カラーF
                                 txtカラーFrom.Text = Format(.mlngOutCD, "####0")
                                 lblカラーNmFrom.Text = .mstrOutNM
-                                If gudt項目Data(17).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_カラー).mintCopyFlag = 1 Then
                                     txtカラーTo.Text = txtカラーFrom.Text
                                     lblカラーNmTo.Text = lblカラーNmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 34
+                            Case C_カラーT
                                 txtカラーTo.Text = Format(.mlngOutCD, "####0")
                                 lblカラーNmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 35
+                            Case C_サイズF
                                 txtサイズFrom.Text = Format(.mlngOutCD, "####0")
                                 lblサイズNmFrom.Text = .mstrOutNM
-                                If gudt項目Data(18).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_サイズ).mintCopyFlag = 1 Then
                                     txtサイズTo.Text = txtサイズFrom.Text
                                     lblサイズNmTo.Text = lblサイズNmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 36
+                            Case C_サイズT
                                 txtサイズTo.Text = Format(.mlngOutCD, "####0")
                                 lblサイズNmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
                             '2014/03/01 add 季節
-                            Case 37
+                            Case C_季節F
                                 txt季節From.Text = Format(.mlngOutCD, "####0")
                                 lbl季節NmFrom.Text = .mstrOutNM
-                                If gudt項目Data(19).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_季節).mintCopyFlag = 1 Then
                                     txt季節To.Text = txt季節From.Text
                                     lbl季節NmTo.Text = lbl季節NmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 38
+                            Case C_季節T
                                 txt季節To.Text = Format(.mlngOutCD, "####0")
                                 lbl季節NmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
                             '2014/03/01 add
                             '2020/07/29 add
-                            Case 53
+                            Case C_店舗１F
                                 txt店舗１From.Text = Format(.mlngOutCD, "####0") 'v7.0.3 ADD
                                 lbl店舗１NmFrom.Text = .mstrOutNM
-                                If gudt項目Data(27).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_店舗１).mintCopyFlag = 1 Then
                                     txt店舗１To.Text = txt店舗１From.Text
                                     lbl店舗１NmTo.Text = lbl店舗１NmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 54
+                            Case C_店舗１T
                                 txt店舗１To.Text = Format(.mlngOutCD, "####0") 'v7.0.3 ADD
                                 lbl店舗１NmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 55
+                            Case C_テンダーF
                                 txtテンダーFrom.Text = Format(.mlngOutCD, "####0")
                                 lblテンダーNmFrom.Text = .mstrOutNM
-                                If gudt項目Data(28).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_テンダー).mintCopyFlag = 1 Then
                                     txtテンダーTo.Text = txtテンダーFrom.Text
                                     lblテンダーNmTo.Text = lblテンダーNmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
-                            Case 56
+                            Case C_テンダーT
                                 txtテンダーTo.Text = Format(.mlngOutCD, "####0")
                                 lblテンダーNmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
                                 '2020/07/29
-                            Case 91
+                            Case C_担当者変更
                                 ' Tag 91 passes the picked code to sub担当者変更 and then calls
                                 ' CntFP.cntsubFP_Disp(1). Focus is not moved.
                                 Call sub担当者変更(.mlngOutCD, True)
                                 ' 2013/07/08 Add Start ------------------------
                                 CntFP.cntsubFP_Disp(1)
-                            Case 57
+                            Case C_メーカーGPF
                                 txtメーカーGPFrom.Text = Format(.mlngOutCD, "####0")
                                 lblメーカーGPNmFrom.Text = .mstrOutNM
-                                If gudt項目Data(29).mintCopyFlag = 1 Then
+                                If gudt項目Data(C_メーカーGP).mintCopyFlag = 1 Then
                                     txtメーカーGPTo.Text = txtメーカーGPFrom.Text
                                     lblメーカーGPNmTo.Text = lblメーカーGPNmFrom.Text
                                 End If
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
                                 ' 2013/07/08 Add End ---------------------------
-                            Case 58
+                            Case C_メーカーGPT
                                 Me.txtメーカーGPTo.Text = Format(.mlngOutCD, "####0")
                                 lblメーカーGPNmTo.Text = .mstrOutNM
                                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)

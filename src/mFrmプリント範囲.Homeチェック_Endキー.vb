@@ -10,11 +10,11 @@ Partial Public Class mFrmプリント範囲
         Dim blnRtn As Boolean = False
 
         '入力があった場合所有権チェック
-        If gudt項目Data(1).mintFlag <> 0 AndAlso gudt項目Data(1).mintFlag <= 1 Then
+        If gudt項目Data(C_店舗).mintFlag <> 0 AndAlso gudt項目Data(C_店舗).mintFlag <= 1 Then
 
             ' With processing store 99999 and a To field in use, the range passes only when From
             ' equals To. Both texts must then hold integers, or CInt throws.
-            If gintIni処理店舗 <> 99999 Or gudt項目Data(1).mintToTxtFlag = 0 Then
+            If gintIni処理店舗 <> 99999 Or gudt項目Data(C_店舗).mintToTxtFlag = 0 Then
 
                 blnRtn = True
                 gFrmMs_Get.mintIn処理店舗 = Me.txt店舗From.Text
@@ -43,14 +43,14 @@ Partial Public Class mFrmプリント範囲
         Dim iTemcd As Integer = 0
 
         '入力があった場合所有権チェック
-        If gudt項目Data(1).mintFlag <> 0 AndAlso gudt項目Data(1).mintFlag <= 1 Then
+        If gudt項目Data(C_店舗).mintFlag <> 0 AndAlso gudt項目Data(C_店舗).mintFlag <= 1 Then
 
             dt = New DataTable
             ' This is set before the lookup so the From store stays in effect when From equals To.
             ' A successful lookup replaces it with CD.
             gFrmMs_Get.mintIn処理店舗 = Me.txt店舗From.Text                      'アンカー用に入力値を設定する
             '共通ルーチンを設定する 20091021
-            If gintIni処理店舗 <> 99999 Or gudt項目Data(1).mintToTxtFlag = 0 Then
+            If gintIni処理店舗 <> 99999 Or gudt項目Data(C_店舗).mintToTxtFlag = 0 Then
 
                 'アンカーした店舗が、ベースアンカーした店舗より下階層の店舗だと、DataTableに１レコードもどってこないので、チェックしてやる 20091118
                 '上階層のアクセスがDataTableもどすようにする 20091223
@@ -88,10 +88,10 @@ Partial Public Class mFrmプリント範囲
         Dim blnRtn As Boolean = False
 
         '入力があった場合所有権チェック
-        If gudt項目Data(1).mintFlag <> 0 Then
+        If gudt項目Data(C_店舗).mintFlag <> 0 Then
 
             '共通ルーチンを設定する 20091021
-            If gintIni処理店舗 <> 99999 Or gudt項目Data(1).mintToTxtFlag = 0 Then
+            If gintIni処理店舗 <> 99999 Or gudt項目Data(C_店舗).mintToTxtFlag = 0 Then
 
                 blnRtn = True
                 gFrmMs_Get.mintIn処理店舗 = Me.txt店舗From.Text
@@ -121,21 +121,21 @@ Partial Public Class mFrmプリント範囲
         ' Tags other than 11 and 12 leave intMaster at 0, so entry 0 decides whether the dialog
         ' opens.
         Select Case mintTag
-            Case 11, 12
+            Case C_部門F, C_部門T
                 intMaster = 6
         End Select
 
         Select Case gudt項目Data(intMaster).mintHome
             Case 5
                 Select Case mintTag
-                    Case 11
+                    Case C_部門F
                         ' An empty text also equals Nothing here. Writing "0" keeps CInt from
                         ' throwing and leads to the unfiltered list.
                         If Me.txt部門From.Text = Nothing Then
                             Me.txt部門From.Text = "0"
                         End If
                         intCd = CInt(Me.txt部門From.Text)
-                    Case 12
+                    Case C_部門T
                         If Me.txt部門To.Text = Nothing Then
                             Me.txt部門To.Text = "0"
                         End If
@@ -168,10 +168,10 @@ Partial Public Class mFrmプリント範囲
 
                         If .mblnOutFlag = True Then
                             Select Case mintTag
-                                Case 11
+                                Case C_部門F
                                     Me.txt部門From.Text = Format(.mlngOutCD, "###0")
                                     SelectNextControl(Me.ActiveControl, True, True, True, True)
-                                Case 12
+                                Case C_部門T
                                     Me.txt部門To.Text = Format(.mlngOutCD, "###0")
                                     SelectNextControl(Me.ActiveControl, True, True, True, True)
                             End Select
@@ -194,14 +194,14 @@ Partial Public Class mFrmプリント範囲
 
                         If .mblnOutFlag = True Then
                             Select Case mintTag
-                                Case 11
+                                Case C_部門F
                                     Me.txt部門From.Text = Format(.mlngOutCD, "###0")
                                     ' After an unfiltered pick the handler runs again, so the
                                     ' dialog reopens filtered on the picked code (picking 12 gives
                                     ' From = To = 12). A pick of 0 reopens it unfiltered, and
                                     ' cancelling ends the loop.
                                     SubEnd_Key_Down()
-                                Case 12
+                                Case C_部門T
                                     Me.txt部門To.Text = Format(.mlngOutCD, "###0")
                                     SubEnd_Key_Down()
                             End Select

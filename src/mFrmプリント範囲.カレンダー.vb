@@ -37,9 +37,9 @@ Partial Public Class mFrmプリント範囲
 			' Tags come in From/To pairs: 3/4 are year-month, 5/6 and 39–48 are dates. From fields
 			' use C_Left_B and a 2-pixel gap. To fields use C_Left_E and gaps of 5 and 10.
 			Select Case mintTag
-				Case 3
-					.Top = gudt項目Data(2).mintPosY + 28 + 2
-					.Left = gudt項目Data(2).mintPosX + C_Left_B + 2
+				Case C_年月F
+					.Top = gudt項目Data(C_年月).mintPosY + 28 + 2
+					.Left = gudt項目Data(C_年月).mintPosX + C_Left_B + 2
 					' A year-month such as "2024/05" becomes 202405, then 202405 * 100 + 1 =
 					' 20240501, formatted as "2024/05/01". The calendar therefore opens on the
 					' first of that month.
@@ -52,9 +52,9 @@ Partial Public Class mFrmプリント範囲
 					End If
 					.Text = "年月の選択"
 					txtCalen = txt年月From
-				Case 4
-					.Top = gudt項目Data(2).mintPosY + 28 + 5
-					.Left = gudt項目Data(2).mintPosX + C_Left_E + 10
+				Case C_年月T
+					.Top = gudt項目Data(C_年月).mintPosY + 28 + 5
+					.Left = gudt項目Data(C_年月).mintPosX + C_Left_E + 10
 					If IsDate(Format(CInt(Replace(txt年月To.Text, "/", "")) * 100 + 1, "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(CInt(Replace(txt年月To.Text, "/", "")) * 100 + 1, "0000/00/00"))
 					Else
@@ -62,9 +62,9 @@ Partial Public Class mFrmプリント範囲
 					End If
 					.Text = "年月の選択"
 					txtCalen = txt年月To
-				Case 5
-					.Top = gudt項目Data(3).mintPosY + 28 + 2
-					.Left = gudt項目Data(3).mintPosX + C_Left_B + 2
+				Case C_日付F
+					.Top = gudt項目Data(C_日付).mintPosY + 28 + 2
+					.Left = gudt項目Data(C_日付).mintPosX + C_Left_B + 2
 					' A full date such as "2024/05/17" strips to 20240517 and formats back to
 					' "2024/05/17". Text that does not form a real date falls back to
 					' gintSTART_Date.
@@ -76,9 +76,9 @@ Partial Public Class mFrmプリント範囲
 					.Text = "年月日の選択"
 
 					txtCalen = txt日付From
-				Case 6
-					.Top = gudt項目Data(3).mintPosY + 28 + 5
-					.Left = gudt項目Data(3).mintPosX + C_Left_E + 10
+				Case C_日付T
+					.Top = gudt項目Data(C_日付).mintPosY + 28 + 5
+					.Left = gudt項目Data(C_日付).mintPosX + C_Left_E + 10
 					If IsDate(Format(CInt(Replace(txt日付To.Text, "/", "")), "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(Format(CInt(Replace(txt日付To.Text, "/", "")), "0000/00/00"), ""))
 					Else
@@ -87,9 +87,9 @@ Partial Public Class mFrmプリント範囲
 					.Text = "年月日の選択"
 					txtCalen = txt日付To
 
-				Case 39
-					.Top = gudt項目Data(20).mintPosY + 28 + 2
-					.Left = gudt項目Data(20).mintPosX + C_Left_B + 2
+				Case C_年月日F
+					.Top = gudt項目Data(C_年月日).mintPosY + 28 + 2
+					.Left = gudt項目Data(C_年月日).mintPosX + C_Left_B + 2
 					If IsDate(Format(CInt(Replace(txt年月日From.Text, "/", "")), "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(Format(CInt(Replace(txt年月日From.Text, "/", "")), "0000/00/00"), ""))
 					Else
@@ -97,9 +97,9 @@ Partial Public Class mFrmプリント範囲
 					End If
 					.Text = "年月日の選択"
 					txtCalen = txt年月日From
-				Case 40
-					.Top = gudt項目Data(20).mintPosY + 28 + 5
-					.Left = gudt項目Data(20).mintPosX + C_Left_E + 10
+				Case C_年月日T
+					.Top = gudt項目Data(C_年月日).mintPosY + 28 + 5
+					.Left = gudt項目Data(C_年月日).mintPosX + C_Left_E + 10
 					If IsDate(Format(CInt(Replace(txt年月日To.Text, "/", "")), "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(Format(CInt(Replace(txt年月日To.Text, "/", "")), "0000/00/00"), ""))
 					Else
@@ -107,9 +107,9 @@ Partial Public Class mFrmプリント範囲
 					End If
 					.Text = "年月日の選択"
 					txtCalen = txt年月日To
-				Case 41
-					.Top = gudt項目Data(21).mintPosY + 28 + 2
-					.Left = gudt項目Data(21).mintPosX + C_Left_B + 2
+				Case C_年月日２F
+					.Top = gudt項目Data(C_年月日２).mintPosY + 28 + 2
+					.Left = gudt項目Data(C_年月日２).mintPosX + C_Left_B + 2
 					If IsDate(Format(CInt(Replace(txt年月日２From.Text, "/", "")), "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(Format(CInt(Replace(txt年月日２From.Text, "/", "")), "0000/00/00"), ""))
 					Else
@@ -117,9 +117,9 @@ Partial Public Class mFrmプリント範囲
 					End If
 					.Text = "年月日の選択"
 					txtCalen = txt年月日２From
-				Case 42
-					.Top = gudt項目Data(21).mintPosY + 28 + 5
-					.Left = gudt項目Data(21).mintPosX + C_Left_E + 10
+				Case C_年月日２T
+					.Top = gudt項目Data(C_年月日２).mintPosY + 28 + 5
+					.Left = gudt項目Data(C_年月日２).mintPosX + C_Left_E + 10
 					If IsDate(Format(CInt(Replace(txt年月日２To.Text, "/", "")), "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(Format(CInt(Replace(txt年月日２To.Text, "/", "")), "0000/00/00"), ""))
 					Else
@@ -127,9 +127,9 @@ Partial Public Class mFrmプリント範囲
 					End If
 					.Text = "年月日の選択"
 					txtCalen = txt年月日２To
-				Case 43
-					.Top = gudt項目Data(22).mintPosY + 28 + 2
-					.Left = gudt項目Data(22).mintPosX + C_Left_B + 2
+				Case C_年月日３F
+					.Top = gudt項目Data(C_年月日３).mintPosY + 28 + 2
+					.Left = gudt項目Data(C_年月日３).mintPosX + C_Left_B + 2
 					If IsDate(Format(CInt(Replace(txt年月日３From.Text, "/", "")), "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(Format(CInt(Replace(txt年月日３From.Text, "/", "")), "0000/00/00"), ""))
 					Else
@@ -137,9 +137,9 @@ Partial Public Class mFrmプリント範囲
 					End If
 					.Text = "年月日の選択"
 					txtCalen = txt年月日３From
-				Case 44
-					.Top = gudt項目Data(22).mintPosY + 28 + 5
-					.Left = gudt項目Data(22).mintPosX + C_Left_E + 10
+				Case C_年月日３T
+					.Top = gudt項目Data(C_年月日３).mintPosY + 28 + 5
+					.Left = gudt項目Data(C_年月日３).mintPosX + C_Left_E + 10
 					If IsDate(Format(CInt(Replace(txt年月日３To.Text, "/", "")), "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(Format(CInt(Replace(txt年月日３To.Text, "/", "")), "0000/00/00"), ""))
 					Else
@@ -147,9 +147,9 @@ Partial Public Class mFrmプリント範囲
 					End If
 					.Text = "年月日の選択"
 					txtCalen = txt年月日３To
-				Case 45
-					.Top = gudt項目Data(23).mintPosY + 28 + 2
-					.Left = gudt項目Data(23).mintPosX + C_Left_B + 2
+				Case C_年月日４F
+					.Top = gudt項目Data(C_年月日４).mintPosY + 28 + 2
+					.Left = gudt項目Data(C_年月日４).mintPosX + C_Left_B + 2
 					If IsDate(Format(CInt(Replace(txt年月日４From.Text, "/", "")), "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(Format(CInt(Replace(txt年月日４From.Text, "/", "")), "0000/00/00"), ""))
 					Else
@@ -157,9 +157,9 @@ Partial Public Class mFrmプリント範囲
 					End If
 					.Text = "年月日の選択"
 					txtCalen = txt年月日４From
-				Case 46
-					.Top = gudt項目Data(23).mintPosY + 28 + 5
-					.Left = gudt項目Data(23).mintPosX + C_Left_E + 10
+				Case C_年月日４T
+					.Top = gudt項目Data(C_年月日４).mintPosY + 28 + 5
+					.Left = gudt項目Data(C_年月日４).mintPosX + C_Left_E + 10
 					If IsDate(Format(CInt(Replace(txt年月日４To.Text, "/", "")), "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(Format(CInt(Replace(txt年月日４To.Text, "/", "")), "0000/00/00"), ""))
 					Else
@@ -167,9 +167,9 @@ Partial Public Class mFrmプリント範囲
 					End If
 					.Text = "年月日の選択"
 					txtCalen = txt年月日４To
-				Case 47
-					.Top = gudt項目Data(24).mintPosY + 28 + 2
-					.Left = gudt項目Data(24).mintPosX + C_Left_B + 2
+				Case C_年月日５F
+					.Top = gudt項目Data(C_年月日５).mintPosY + 28 + 2
+					.Left = gudt項目Data(C_年月日５).mintPosX + C_Left_B + 2
 					If IsDate(Format(CInt(Replace(txt年月日５From.Text, "/", "")), "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(Format(CInt(Replace(txt年月日５From.Text, "/", "")), "0000/00/00"), ""))
 					Else
@@ -177,9 +177,9 @@ Partial Public Class mFrmプリント範囲
 					End If
 					.Text = "年月日の選択"
 					txtCalen = txt年月日５From
-				Case 48
-					.Top = gudt項目Data(24).mintPosY + 28 + 5
-					.Left = gudt項目Data(24).mintPosX + C_Left_E + 10
+				Case C_年月日５T
+					.Top = gudt項目Data(C_年月日５).mintPosY + 28 + 5
+					.Left = gudt項目Data(C_年月日５).mintPosX + C_Left_E + 10
 					If IsDate(Format(CInt(Replace(txt年月日５To.Text, "/", "")), "0000/00/00")) Then
 						.mclMCalender1.SelectionEnd = CDate(Format(Format(CInt(Replace(txt年月日５To.Text, "/", "")), "0000/00/00"), ""))
 					Else
@@ -204,47 +204,47 @@ Partial Public Class mFrmプリント範囲
 				Call mclMCalender_Get(.mdtmOutDate)
 			Else
 				Select Case mintTag
-					Case 3
+					Case C_年月F
 						txt年月From.Focus()
 						txt年月From.SelectAll()
-					Case 4
+					Case C_年月T
 						txt年月To.Focus()
 						txt年月To.SelectAll()
-					Case 5
+					Case C_日付F
 						txt日付From.Focus()
 						txt日付From.SelectAll()
-					Case 6
+					Case C_日付T
 						txt日付To.Focus()
 						txt日付To.SelectAll()
 						'2016/10/11
-					Case 39
+					Case C_年月日F
 						txt年月日From.Focus()
 						txt年月日From.SelectAll()
-					Case 40
+					Case C_年月日T
 						txt年月日To.Focus()
 						txt年月日To.SelectAll()
-					Case 41
+					Case C_年月日２F
 						txt年月日２From.Focus()
 						txt年月日２From.SelectAll()
-					Case 42
+					Case C_年月日２T
 						txt年月日２To.Focus()
 						txt年月日２To.SelectAll()
-					Case 43
+					Case C_年月日３F
 						txt年月日３From.Focus()
 						txt年月日３From.SelectAll()
-					Case 44
+					Case C_年月日３T
 						txt年月日３To.Focus()
 						txt年月日３To.SelectAll()
-					Case 45
+					Case C_年月日４F
 						txt年月日４From.Focus()
 						txt年月日４From.SelectAll()
-					Case 46
+					Case C_年月日４T
 						txt年月日４To.Focus()
 						txt年月日４To.SelectAll()
-					Case 47
+					Case C_年月日５F
 						txt年月日５From.Focus()
 						txt年月日５From.SelectAll()
-					Case 48
+					Case C_年月日５T
 						txt年月日５To.Focus()
 						txt年月日５To.SelectAll()
 

@@ -41,7 +41,7 @@ Partial Public Class mFrmプリント範囲
 			' An empty end value is replaced by the configured default. mblnERR_On is reset below
 			' when the range turns out to be valid.
 			If txtカラー名称To.Text = Nothing Then 
-				txtカラー名称To.Text = gudt項目Data(25).mstrInitTo
+				txtカラー名称To.Text = gudt項目Data(C_カラー名称).mstrInitTo
 				mblnERR_On = True
 			End If
 			
@@ -86,7 +86,7 @@ Partial Public Class mFrmプリント範囲
 		Dim drwFind As DataRow
 		Dim strNm As String = ""
 		
-		If gudt項目Data(12).mintFlag = 1 Then
+		If gudt項目Data(C_クラス).mintFlag = 1 Then
 			objKey(0) = intCd
 			drwFind = gdtbClass.Rows.Find(objKey)
 			If Not drwFind Is Nothing Then
@@ -112,7 +112,7 @@ Partial Public Class mFrmプリント範囲
 			If txtクラスFrom.Text = Nothing Then
 				' The text goes through CInt, so it must be numeric and fit Int32 even though the
 				' lookup takes Long.
-				txtクラスFrom.Text = CStr(gudt項目Data(12).mlngInitFrom)
+				txtクラスFrom.Text = CStr(gudt項目Data(C_クラス).mlngInitFrom)
 				lblクラスNmFrom.Text = fncclass_Nm_Get(CInt(txtクラスFrom.Text))
 				' In the From handlers mblnERR_On stays True after a default is filled in, because
 				' nothing later resets it.
@@ -148,7 +148,7 @@ Partial Public Class mFrmプリント範囲
 			
 		Else
 			If txtクラスTo.Text = Nothing Then
-				txtクラスTo.Text = CStr(gudt項目Data(12).mlngInitTo)
+				txtクラスTo.Text = CStr(gudt項目Data(C_クラス).mlngInitTo)
 				lblクラスNmTo.Text = fncclass_Nm_Get(CInt(txtクラスTo.Text))
 				mblnERR_On = True
 			Else
@@ -187,7 +187,7 @@ Partial Public Class mFrmプリント範囲
 	Private Sub txtクラスFrom_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtクラスFrom.KeyDown
 		' Enter on a non-empty value other than "0" arms the copy to the To box. KeyDown runs
 		' before the following LostFocus.
-		If gudt項目Data(12).mintCopyFlag = 1 AndAlso e.KeyCode = Keys.Return Then
+		If gudt項目Data(C_クラス).mintCopyFlag = 1 AndAlso e.KeyCode = Keys.Return Then
 			If txtクラスFrom.Text <> Nothing AndAlso txtクラスFrom.Text <> "0" Then
 				mblnFromTo = True
 			End If
@@ -195,7 +195,7 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 	
 	Private Sub lblクラス_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblクラス.MouseClick
-		If gudt項目Data(12).mintToTxtFlag <> 1 Then
+		If gudt項目Data(C_クラス).mintToTxtFlag <> 1 Then
 			' The Tag is set on the control that currently has focus, not on the label, before
 			' subタグ処理 runs.
 			Me.ActiveControl.Tag = 23
@@ -204,25 +204,25 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 	
 	Private Sub cboクラスFrom_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboクラスFrom.DropDown
-		cboクラスFrom.SetBounds(gudt項目Data(12).mintPosX + C_Left_A, gudt項目Data(12).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+		cboクラスFrom.SetBounds(gudt項目Data(C_クラス).mintPosX + C_Left_A, gudt項目Data(C_クラス).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		' At most 10 items are shown before the list scrolls.
 		cboクラスFrom.MaxDropDownItems = 10
 	End Sub
 	
 	Private Sub cboクラスFrom_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboクラスFrom.DropDownClosed
-		cboクラスFrom.SetBounds(gudt項目Data(12).mintPosX + C_Left_B, gudt項目Data(12).mintPosY, 20, 20)
+		cboクラスFrom.SetBounds(gudt項目Data(C_クラス).mintPosX + C_Left_B, gudt項目Data(C_クラス).mintPosY, 20, 20)
 		cboクラスFrom.Refresh()
 		' Closing the From list moves on to the To box.
 		txtクラスTo.Focus()
 	End Sub
 	
 	Private Sub cboクラスTo_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboクラスTo.DropDown
-		cboクラスTo.SetBounds(gudt項目Data(12).mintPosX + C_Left_D, gudt項目Data(12).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+		cboクラスTo.SetBounds(gudt項目Data(C_クラス).mintPosX + C_Left_D, gudt項目Data(C_クラス).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cboクラスTo.MaxDropDownItems = 10
 	End Sub
 	
 	Private Sub cboクラスTo_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboクラスTo.DropDownClosed
-		cboクラスTo.SetBounds(gudt項目Data(12).mintPosX + C_Left_E, gudt項目Data(12).mintPosY, 20, 20)
+		cboクラスTo.SetBounds(gudt項目Data(C_クラス).mintPosX + C_Left_E, gudt項目Data(C_クラス).mintPosY, 20, 20)
 		cboクラスTo.Refresh()
 		txtクラスTo.Focus()
 		' The To box is focused first so that SelectNextControl advances to the control after it.
@@ -237,7 +237,7 @@ Partial Public Class mFrmプリント範囲
 		txtクラスFrom.Text = Format(CInt(drwClass("CD")), "###0")
 		lblクラスNmFrom.Text = CStr(drwClass("NM"))
 		' A list pick copies to To immediately when the copy flag is set, without needing Enter.
-		If gudt項目Data(12).mintCopyFlag = 1 Then
+		If gudt項目Data(C_クラス).mintCopyFlag = 1 Then
 			txtクラスTo.Text = txtクラスFrom.Text
 			lblクラスNmTo.Text = lblクラスNmFrom.Text
 		End If
@@ -258,7 +258,7 @@ Partial Public Class mFrmプリント範囲
 			
 		Else
 			If txtサイズ名称From.Text = Nothing Then
-				txtサイズ名称From.Text = gudt項目Data(26).mstrInitFrom
+				txtサイズ名称From.Text = gudt項目Data(C_サイズ名称).mstrInitFrom
 				mblnERR_On = True
 			End If
 			
@@ -266,7 +266,7 @@ Partial Public Class mFrmプリント範囲
 			' empty. Unlike codes, no Enter is required.
 			If txtサイズ名称From.Text = "" Then
 				
-			ElseIf gudt項目Data(26).mintCopyFlag = 1 Then
+			ElseIf gudt項目Data(C_サイズ名称).mintCopyFlag = 1 Then
 				txtサイズ名称To.Text = txtサイズ名称From.Text
 			End If
 			mblnFromTo = False
@@ -286,7 +286,7 @@ Partial Public Class mFrmプリント範囲
 			
 		Else
 			If txtサイズ名称To.Text = Nothing Then
-				txtサイズ名称To.Text = gudt項目Data(26).mstrInitTo
+				txtサイズ名称To.Text = gudt項目Data(C_サイズ名称).mstrInitTo
 				mblnERR_On = True
 			End If
 			
@@ -324,7 +324,7 @@ Partial Public Class mFrmプリント範囲
 		Dim drwFind As DataRow
 		Dim strNm As String = ""
 		
-		If gudt項目Data(28).mintFlag = 1 Then
+		If gudt項目Data(C_テンダー).mintFlag = 1 Then
 			objKey(0) = intCd
 			drwFind = gdtbTender.Rows.Find(objKey)
 			If Not drwFind Is Nothing Then
@@ -348,7 +348,7 @@ Partial Public Class mFrmプリント範囲
 			
 		Else
 			If txtテンダーFrom.Text = Nothing Then
-				txtテンダーFrom.Text = CStr(gudt項目Data(28).mlngInitFrom)
+				txtテンダーFrom.Text = CStr(gudt項目Data(C_テンダー).mlngInitFrom)
 				lblテンダーNmFrom.Text = fncTender_Nm_Get(CInt(txtテンダーFrom.Text))
 				mblnERR_On = True
 			Else
@@ -380,7 +380,7 @@ Partial Public Class mFrmプリント範囲
 			
 		Else
 			If txtテンダーTo.Text = Nothing Then
-				txtテンダーTo.Text = CStr(gudt項目Data(28).mlngInitTo)
+				txtテンダーTo.Text = CStr(gudt項目Data(C_テンダー).mlngInitTo)
 				lblテンダーNmTo.Text = fncTender_Nm_Get(CInt(txtテンダーTo.Text))
 				mblnERR_On = True
 			Else
@@ -413,7 +413,7 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 	
 	Private Sub txtテンダーFrom_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtテンダーFrom.KeyDown
-		If gudt項目Data(28).mintCopyFlag = 1 AndAlso e.KeyCode = Keys.Return Then
+		If gudt項目Data(C_テンダー).mintCopyFlag = 1 AndAlso e.KeyCode = Keys.Return Then
 			If txtテンダーFrom.Text <> Nothing AndAlso txtテンダーFrom.Text <> "0" Then
 				mblnFromTo = True
 			End If
@@ -422,31 +422,31 @@ Partial Public Class mFrmプリント範囲
 	
 	Private Sub lblテンダー_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblテンダー.MouseClick
 		' Flags 10 and 11 switch the label to the multi-select dialog instead of the code lookup.
-		If gudt項目Data(28).mintFlag = 10 Or gudt項目Data(28).mintFlag = 11 Then
+		If gudt項目Data(C_テンダー).mintFlag = 10 Or gudt項目Data(C_テンダー).mintFlag = 11 Then
 			Subテンダー自由選択()
-		ElseIf gudt項目Data(28).mintToTxtFlag = 0 Then
+		ElseIf gudt項目Data(C_テンダー).mintToTxtFlag = 0 Then
 			subタグ処理()
 		End If
 	End Sub
 	
 	Private Sub cboテンダーFrom_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboテンダーFrom.DropDown
-		cboテンダーFrom.SetBounds(gudt項目Data(28).mintPosX + C_Left_A, gudt項目Data(28).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+		cboテンダーFrom.SetBounds(gudt項目Data(C_テンダー).mintPosX + C_Left_A, gudt項目Data(C_テンダー).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cboテンダーFrom.MaxDropDownItems = 10
 	End Sub
 	
 	Private Sub cboテンダーFrom_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboテンダーFrom.DropDownClosed
-		cboテンダーFrom.SetBounds(gudt項目Data(28).mintPosX + C_Left_B, gudt項目Data(28).mintPosY, 20, 20)
+		cboテンダーFrom.SetBounds(gudt項目Data(C_テンダー).mintPosX + C_Left_B, gudt項目Data(C_テンダー).mintPosY, 20, 20)
 		cboテンダーFrom.Refresh()
 		txtテンダーTo.Focus()
 	End Sub
 	
 	Private Sub cboテンダーTo_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboテンダーTo.DropDown
-		cboテンダーTo.SetBounds(gudt項目Data(28).mintPosX + C_Left_D, gudt項目Data(28).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+		cboテンダーTo.SetBounds(gudt項目Data(C_テンダー).mintPosX + C_Left_D, gudt項目Data(C_テンダー).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cboテンダーTo.MaxDropDownItems = 10
 	End Sub
 	
 	Private Sub cboテンダーTo_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboテンダーTo.DropDownClosed
-		cboテンダーTo.SetBounds(gudt項目Data(28).mintPosX + C_Left_E, gudt項目Data(28).mintPosY, 20, 20)
+		cboテンダーTo.SetBounds(gudt項目Data(C_テンダー).mintPosX + C_Left_E, gudt項目Data(C_テンダー).mintPosY, 20, 20)
 		cboテンダーTo.Refresh()
 		txtテンダーTo.Focus()
 		Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
@@ -457,7 +457,7 @@ Partial Public Class mFrmプリント範囲
 		Dim drwTender As DataRow = gdtbTender.Rows(cboテンダーFrom.SelectedIndex)
 		txtテンダーFrom.Text = Format(CInt(drwTender("CD")), "###0")
 		lblテンダーNmFrom.Text = CStr(drwTender("NM"))
-		If gudt項目Data(28).mintCopyFlag = 1 Then
+		If gudt項目Data(C_テンダー).mintCopyFlag = 1 Then
 			txtテンダーTo.Text = txtテンダーFrom.Text
 			lblテンダーNmTo.Text = lblテンダーNmFrom.Text
 		End If
@@ -475,19 +475,19 @@ Partial Public Class mFrmプリント範囲
 	''' mblnOutFlag, the label keeps its old text.
 	''' </summary>
 	Public Sub Subテンダー自由選択()
-		If gudt項目Data(28).mintFlag = 10 Or gudt項目Data(28).mintFlag = 11 Then
+		If gudt項目Data(C_テンダー).mintFlag = 10 Or gudt項目Data(C_テンダー).mintFlag = 11 Then
 			Dim intCnt As Integer
 			Dim strCD As String
 			Dim strNM As String
 			
 			With gFrmテンダー選択
 				.gobjcommDB = gobjCommDB
-				.mintテンダー選択 = gudt項目Data(28).mintFlag
+				.mintテンダー選択 = gudt項目Data(C_テンダー).mintFlag
 				' The asterisk and colon are stripped from the caption, so "*Tender:" is passed as
 				' "Tender".
 				.mstr名称 = Replace(Replace(lblテンダー.Text, "*", ""), ":", "")
-				.mlngTender_S = gudt項目Data(28).mlngInitFrom
-				.mlngTender_E = gudt項目Data(28).mlngInitTo
+				.mlngTender_S = gudt項目Data(C_テンダー).mlngInitFrom
+				.mlngTender_E = gudt項目Data(C_テンダー).mlngInitTo
 				.gobjcommDB.mbln起動終了No_Log = True
 				.ShowDialog()
 				
@@ -522,7 +522,7 @@ Partial Public Class mFrmプリント範囲
 		Dim drwFind As DataRow
 		Dim strNm As String = ""
 		
-		If gudt項目Data(29).mintFlag = 1 Then
+		If gudt項目Data(C_メーカーGP).mintFlag = 1 Then
 			objKey(0) = intCd
 			drwFind = gdtbMakerGp.Rows.Find(objKey)
 			If Not drwFind Is Nothing Then
@@ -553,7 +553,7 @@ Partial Public Class mFrmプリント範囲
 			
 		Else
 			If txtメーカーGPFrom.Text = Nothing Then
-				txtメーカーGPFrom.Text = CStr(gudt項目Data(29).mlngInitFrom)
+				txtメーカーGPFrom.Text = CStr(gudt項目Data(C_メーカーGP).mlngInitFrom)
 				lblメーカーGPNmFrom.Text = fncMakerGp_Nm_Get(CInt(txtメーカーGPFrom.Text))
 				mblnERR_On = True
 			Else
@@ -592,7 +592,7 @@ Partial Public Class mFrmプリント範囲
 			
 		Else
 			If txtメーカーGPTo.Text = Nothing Then
-				txtメーカーGPTo.Text = CStr(gudt項目Data(29).mlngInitTo)
+				txtメーカーGPTo.Text = CStr(gudt項目Data(C_メーカーGP).mlngInitTo)
 				lblメーカーGPNmTo.Text = fncMakerGp_Nm_Get(CInt(txtメーカーGPTo.Text))
 				mblnERR_On = True
 			Else
@@ -628,7 +628,7 @@ Partial Public Class mFrmプリント範囲
 		If gudt項目Data.Length <= 29 Then
 			Exit Sub
 		End If
-		If gudt項目Data(29).mintCopyFlag = 1 AndAlso e.KeyCode = Keys.Return Then
+		If gudt項目Data(C_メーカーGP).mintCopyFlag = 1 AndAlso e.KeyCode = Keys.Return Then
 			If txtメーカーGPFrom.Text <> Nothing AndAlso txtメーカーGPFrom.Text <> "0" Then
 				mblnFromTo = True
 			End If
@@ -639,7 +639,7 @@ Partial Public Class mFrmプリント範囲
 		If gudt項目Data.Length <= 29 Then
 			Exit Sub
 		End If
-		If gudt項目Data(29).mintToTxtFlag <> 1 Then
+		If gudt項目Data(C_メーカーGP).mintToTxtFlag <> 1 Then
 			' Tag 57 marks the maker group lookup, as 23 does for class.
 			Me.ActiveControl.Tag = 57
 			subタグ処理()
@@ -650,7 +650,7 @@ Partial Public Class mFrmプリント範囲
 		If gudt項目Data.Length <= 29 Then
 			Exit Sub
 		End If
-		cboメーカーGPFrom.SetBounds(gudt項目Data(29).mintPosX + C_Left_A, gudt項目Data(29).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+		cboメーカーGPFrom.SetBounds(gudt項目Data(C_メーカーGP).mintPosX + C_Left_A, gudt項目Data(C_メーカーGP).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cboメーカーGPFrom.MaxDropDownItems = 10
 	End Sub
 	
@@ -658,7 +658,7 @@ Partial Public Class mFrmプリント範囲
 		If gudt項目Data.Length <= 29 Then
 			Exit Sub
 		End If
-		cboメーカーGPFrom.SetBounds(gudt項目Data(29).mintPosX + C_Left_B, gudt項目Data(29).mintPosY, 20, 20)
+		cboメーカーGPFrom.SetBounds(gudt項目Data(C_メーカーGP).mintPosX + C_Left_B, gudt項目Data(C_メーカーGP).mintPosY, 20, 20)
 		cboメーカーGPFrom.Refresh()
 		txtメーカーGPTo.Focus()
 	End Sub
@@ -667,7 +667,7 @@ Partial Public Class mFrmプリント範囲
 		If gudt項目Data.Length <= 29 Then
 			Exit Sub
 		End If
-		cboメーカーGPto.SetBounds(gudt項目Data(29).mintPosX + C_Left_D, gudt項目Data(29).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+		cboメーカーGPto.SetBounds(gudt項目Data(C_メーカーGP).mintPosX + C_Left_D, gudt項目Data(C_メーカーGP).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cboメーカーGPto.MaxDropDownItems = 10
 	End Sub
 	
@@ -675,7 +675,7 @@ Partial Public Class mFrmプリント範囲
 		If gudt項目Data.Length <= 29 Then
 			Exit Sub
 		End If
-		cboメーカーGPto.SetBounds(gudt項目Data(29).mintPosX + C_Left_E, gudt項目Data(29).mintPosY, 20, 20)
+		cboメーカーGPto.SetBounds(gudt項目Data(C_メーカーGP).mintPosX + C_Left_E, gudt項目Data(C_メーカーGP).mintPosY, 20, 20)
 		cboメーカーGPto.Refresh()
 		txtメーカーGPTo.Focus()
 		Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
@@ -688,7 +688,7 @@ Partial Public Class mFrmプリント範囲
 		Dim drwMakerGp As DataRow = gdtbMakerGp.Rows(cboメーカーGPFrom.SelectedIndex)
 		txtメーカーGPFrom.Text = Format(CInt(drwMakerGp("CD")), "###0")
 		lblメーカーGPNmFrom.Text = CStr(drwMakerGp("NM"))
-		If gudt項目Data(29).mintCopyFlag = 1 Then
+		If gudt項目Data(C_メーカーGP).mintCopyFlag = 1 Then
 			txtメーカーGPTo.Text = txtメーカーGPFrom.Text
 			lblメーカーGPNmTo.Text = lblメーカーGPNmFrom.Text
 		End If

@@ -26,14 +26,14 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' 店舗
         '------------------------------
-        If gudt項目Data(1).mintFlag = 1 Then
+        If gudt項目Data(C_店舗).mintFlag = 1 Then
             ' Both store tables are sorted even though mintHome selects only one of them. Any
             ' mintHome other than 3 or 1003 leaves both store combos unbound.
             If gintDispSort_03 = 1 Then
                 Call SubCboBox_Sort(gdtbTenpo)
                 Call SubCboBox_Sort(gdtbTenpoS)
             End If
-            Select Case gudt項目Data(1).mintHome
+            Select Case gudt項目Data(C_店舗).mintHome
                 Case 3
                     cbo店舗From.DataSource = gdtbTenpo
                     cbo店舗From.DisplayMember = "NM"
@@ -52,7 +52,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' 大分類
         '------------------------------
-        If gudt項目Data(4).mintFlag = 1 Then
+        If gudt項目Data(C_大分).mintFlag = 1 Then
             If gintDispSort_07 = 1 Then
                 Call SubCboBox_Sort(gdtbDbnri)
             End If
@@ -65,7 +65,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' 分類
         '------------------------------
-        If gudt項目Data(5).mintFlag = 1 Then
+        If gudt項目Data(C_分類).mintFlag = 1 Then
             If gintDispSort_06 = 1 Then
                 Call SubCboBox_Sort(gdtbBunri)
             End If
@@ -79,7 +79,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' 部門
         '------------------------------
-        If gudt項目Data(6).mintFlag = 1 Then
+        If gudt項目Data(C_部門).mintFlag = 1 Then
             If gintDispSort_05 = 1 Then
                 Call SubCboBox_Sort(gdtbBumon)
             End If
@@ -93,7 +93,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' 仕入先
         '------------------------------
-        If gudt項目Data(7).mintFlag = 1 Then
+        If gudt項目Data(C_仕入先).mintFlag = 1 Then
             If gintDispSort_08 = 1 Then
                 Call SubCboBox_Sort(gdtbSiire)
             End If
@@ -108,7 +108,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' メーカー
         '------------------------------
-        If gudt項目Data(8).mintFlag = 1 Then
+        If gudt項目Data(C_メーカー).mintFlag = 1 Then
             If gintDispSort_09 = 1 Then
                 Call SubCboBox_Sort(gdtbMaker)
             End If
@@ -122,7 +122,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' 担当者
         '------------------------------
-        If gudt項目Data(11).mintFlag = 1 Then
+        If gudt項目Data(C_担当者).mintFlag = 1 Then
             If gintDispSort_14 = 1 Then
                 Call SubCboBox_Sort(gdtbTanto)
             End If
@@ -136,7 +136,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' 得意先V8.0.2 20190730 add
         '------------------------------
-        If gudt項目Data(10).mintFlag = 1 Then
+        If gudt項目Data(C_得意先).mintFlag = 1 Then
             ' A nonzero intKYAKU_COMBO_FLG disables both customer combos instead of binding them.
             If intKYAKU_COMBO_FLG = 0 Then
                 If gintDispSort_22 = 1 Then
@@ -156,7 +156,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' クラス
         '------------------------------
-        If gudt項目Data(12).mintFlag = 1 Then
+        If gudt項目Data(C_クラス).mintFlag = 1 Then
             If gintDispSort_23 = 1 Then
                 Call SubCboBox_Sort(gdtbClass)
             End If
@@ -171,7 +171,7 @@ Partial Public Class mFrmプリント範囲
         '----------------------------
         'カラー
         '----------------------------
-        If gudt項目Data(17).mintFlag = 1 Then
+        If gudt項目Data(C_カラー).mintFlag = 1 Then
             If gintDispSort_1308 = 1 Then
                 Call SubCboBox_Sort(gdtbColor)
             End If
@@ -185,7 +185,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' サイズ
         '------------------------------
-        If gudt項目Data(18).mintFlag = 1 Then
+        If gudt項目Data(C_サイズ).mintFlag = 1 Then
             If gintDispSort_1306 = 1 Then
                 Call SubCboBox_Sort(gdtbSize)
             End If
@@ -202,7 +202,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' 季節
         '------------------------------
-        If gudt項目Data(19).mintFlag = 1 Then   'V2.5.0 Change
+        If gudt項目Data(C_季節).mintFlag = 1 Then   'V2.5.0 Change
             ' Unlike the other lists, season is always re-sorted. It is sorted by name when the
             ' flag is 1, and by code descending otherwise.
             If gintDispSort_1303 = 1 Then
@@ -226,14 +226,14 @@ Partial Public Class mFrmプリント範囲
         ' 表示用店舗分類
         '------------------------------
         If gudt項目Data.Length > 27 Then
-            If gudt項目Data(27).mintFlag = 1 Then
+            If gudt項目Data(C_店舗１).mintFlag = 1 Then
                 ' Not when the store row (item 1) has sorted them already: a second sort would clear
                 ' the tables its combos are bound to.
-                If gintDispSort_03 = 1 And gudt項目Data(1).mintFlag <> 1 Then
+                If gintDispSort_03 = 1 And gudt項目Data(C_店舗).mintFlag <> 1 Then
                     Call SubCboBox_Sort(gdtbTenpo)
                     Call SubCboBox_Sort(gdtbTenpoS)
                 End If
-                Select Case gudt項目Data(27).mintHome
+                Select Case gudt項目Data(C_店舗１).mintHome
                     Case 3
                         cbo店舗１from.DataSource = gdtbTenpo
                         cbo店舗１from.DisplayMember = "NM"
@@ -256,7 +256,7 @@ Partial Public Class mFrmプリント範囲
         ' テンダー
         '------------------------------
         If gudt項目Data.Length > 28 Then
-            If gudt項目Data(28).mintFlag = 1 Then
+            If gudt項目Data(C_テンダー).mintFlag = 1 Then
 
                 cboテンダーFrom.DataSource = gdtbTender
                 cboテンダーFrom.DisplayMember = "NM"
@@ -273,7 +273,7 @@ Partial Public Class mFrmプリント範囲
         ' メーカーGP
         '------------------------------
         If gudt項目Data.Length > 29 Then
-            If gudt項目Data(29).mintFlag = 1 Then
+            If gudt項目Data(C_メーカーGP).mintFlag = 1 Then
 
                 cboメーカーGPFrom.DataSource = gdtbMakerGp
                 cboメーカーGPFrom.DisplayMember = "NM"
@@ -290,7 +290,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         ' 品番
         '------------------------------
-        If gudt項目Data(9).mintFlag = 1 Then
+        If gudt項目Data(C_商品).mintFlag = 1 Then
             If gintDispSort_10 = 1 Then
                 Call SubCboBox_Sort(gdtbSyohn)
             End If
@@ -306,7 +306,7 @@ Partial Public Class mFrmプリント範囲
         '-------------------------------
         '　レジ
         '------------------------------
-        If gudt項目Data(15).mintFlag = 1 Then
+        If gudt項目Data(C_レジ).mintFlag = 1 Then
             If gintDispSort_04 = 1 Then
                 Call SubCboBox_Sort(gdtbRegmf)
             End If
@@ -378,7 +378,7 @@ Partial Public Class mFrmプリント範囲
 
         strRtrn = ""
 
-        If gudt項目Data(18).mintFlag <> 1 Then
+        If gudt項目Data(C_サイズ).mintFlag <> 1 Then
             '使う事が赦された項目でないといけないのです
             fncSize_Nm_Get = strRtrn
             Exit Function
@@ -417,7 +417,7 @@ Partial Public Class mFrmプリント範囲
             ' An empty start field is filled with the configured start default and its name. The
             ' error flag is set so the empty entry is still marked.
             If txtサイズFrom.Text = vbNullString Then
-                txtサイズFrom.Text = gudt項目Data(18).mlngInitFrom
+                txtサイズFrom.Text = gudt項目Data(C_サイズ).mlngInitFrom
                 lblサイズNmFrom.Text = fncSize_Nm_Get(CInt(txtサイズFrom.Text))
                 mblnERR_On = True
             Else
@@ -462,7 +462,7 @@ Partial Public Class mFrmプリント範囲
             'Insert start 05.06.22
             If txtサイズTo.Text = vbNullString Then
                 ' An empty end field gets the configured end default and its name.
-                txtサイズTo.Text = gudt項目Data(18).mlngInitTo
+                txtサイズTo.Text = gudt項目Data(C_サイズ).mlngInitTo
                 lblサイズNmTo.Text = fncSize_Nm_Get(CInt(txtサイズTo.Text))
                 mblnERR_On = True
             Else
@@ -502,7 +502,7 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub txtサイズFrom_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtサイズFrom.KeyDown
 
-        If gudt項目Data(18).mintCopyFlag <> 1 Then
+        If gudt項目Data(C_サイズ).mintCopyFlag <> 1 Then
 
         ElseIf eventArgs.KeyCode = Keys.Enter Then
 
@@ -519,7 +519,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub lblサイズ_MouseClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblサイズ.MouseClick
         ' Only a mintToTxtFlag of exactly 1 suppresses the click here, while the maker label
         ' treats any nonzero value that way.
-        If gudt項目Data(18).mintToTxtFlag = 1 Then
+        If gudt項目Data(C_サイズ).mintToTxtFlag = 1 Then
         Else
             ' A label does not take focus, so this sets the tag on the control that already has
             ' focus. Tag 35 is the size pair in subメモ設定.
@@ -533,7 +533,7 @@ Partial Public Class mFrmプリント範囲
         With cboサイズFrom
             ' Widens the combo to C_ComboBoxWidth while its list is open. The DropDownClosed
             ' handler shrinks it back to 20x20.
-            .SetBounds(gudt項目Data(18).mintPosX + C_Left_A, gudt項目Data(18).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+            .SetBounds(gudt項目Data(C_サイズ).mintPosX + C_Left_A, gudt項目Data(C_サイズ).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
             .MaxDropDownItems = 10
         End With
     End Sub
@@ -542,7 +542,7 @@ Partial Public Class mFrmプリント範囲
         With cboサイズFrom
             ' Shrinks the combo back to its 20x20 button size at the collapsed offset, then moves
             ' focus to the end field.
-            .SetBounds(gudt項目Data(18).mintPosX + C_Left_B, gudt項目Data(18).mintPosY, 20, 20)
+            .SetBounds(gudt項目Data(C_サイズ).mintPosX + C_Left_B, gudt項目Data(C_サイズ).mintPosY, 20, 20)
             .Refresh()
         End With
         txtサイズTo.Focus()
@@ -551,14 +551,14 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cboサイズTo_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboサイズTo.DropDown
         With cboサイズTo
-            .SetBounds(gudt項目Data(18).mintPosX + C_Left_D, gudt項目Data(18).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+            .SetBounds(gudt項目Data(C_サイズ).mintPosX + C_Left_D, gudt項目Data(C_サイズ).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
             .MaxDropDownItems = 10
         End With
     End Sub
 
     Private Sub cboサイズTo_DropDownClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboサイズTo.DropDownClosed
         With cboサイズTo
-            .SetBounds(gudt項目Data(18).mintPosX + C_Left_E, gudt項目Data(18).mintPosY, 20, 20)
+            .SetBounds(gudt項目Data(C_サイズ).mintPosX + C_Left_E, gudt項目Data(C_サイズ).mintPosY, 20, 20)
             .Refresh()
         End With
         ' Focus goes to the end field first so that SelectNextControl moves past the size pair in
@@ -581,7 +581,7 @@ Partial Public Class mFrmプリント範囲
 
         ' With the copy flag set, choosing a start value from the list also fills the end field
         ' and its name.
-        If gudt項目Data(18).mintCopyFlag = 1 Then
+        If gudt項目Data(C_サイズ).mintCopyFlag = 1 Then
             txtサイズTo.Text = txtサイズFrom.Text
             lblサイズNmTo.Text = lblサイズNmFrom.Text
         End If
@@ -613,66 +613,66 @@ Partial Public Class mFrmプリント範囲
         ' gives item 18 (size) and tag 15 gives item 8 (maker). Tags outside 1 to 60 leave the
         ' memo text unchanged.
         Select Case intTag
-            Case 1, 2
-                lblMemo1.Text = gudt項目Data(1).mstrMemo1
-            Case 3, 4
-                lblMemo1.Text = gudt項目Data(2).mstrMemo1
-            Case 5, 6
-                lblMemo1.Text = gudt項目Data(3).mstrMemo1
-            Case 7, 8
-                lblMemo1.Text = gudt項目Data(4).mstrMemo1
-            Case 9, 10
-                lblMemo1.Text = gudt項目Data(5).mstrMemo1
-            Case 11, 12
-                lblMemo1.Text = gudt項目Data(6).mstrMemo1
-            Case 13, 14
-                lblMemo1.Text = gudt項目Data(7).mstrMemo1
-            Case 15, 16
-                lblMemo1.Text = gudt項目Data(8).mstrMemo1
-            Case 17, 18
-                lblMemo1.Text = gudt項目Data(9).mstrMemo1
-            Case 19, 20
-                lblMemo1.Text = gudt項目Data(10).mstrMemo1
-            Case 21, 22
-                lblMemo1.Text = gudt項目Data(11).mstrMemo1
-            Case 23, 24
-                lblMemo1.Text = gudt項目Data(12).mstrMemo1
-            Case 25, 26
-                lblMemo1.Text = gudt項目Data(13).mstrMemo1
-            Case 27, 28
-                lblMemo1.Text = gudt項目Data(14).mstrMemo1
-            Case 29, 30
-                lblMemo1.Text = gudt項目Data(15).mstrMemo1
-            Case 31, 32
-                lblMemo1.Text = gudt項目Data(16).mstrMemo1
-            Case 33, 34
-                lblMemo1.Text = gudt項目Data(17).mstrMemo1
-            Case 35, 36
-                lblMemo1.Text = gudt項目Data(18).mstrMemo1
-            Case 37, 38
-                lblMemo1.Text = gudt項目Data(19).mstrMemo1
-            Case 39, 40
-                lblMemo1.Text = gudt項目Data(20).mstrMemo1
-            Case 41, 42
-                lblMemo1.Text = gudt項目Data(21).mstrMemo1
-            Case 43, 44
-                lblMemo1.Text = gudt項目Data(22).mstrMemo1
-            Case 45, 46
-                lblMemo1.Text = gudt項目Data(23).mstrMemo1
-            Case 47, 48
-                lblMemo1.Text = gudt項目Data(24).mstrMemo1
-            Case 49, 50
-                lblMemo1.Text = gudt項目Data(25).mstrMemo1
-            Case 51, 52
-                lblMemo1.Text = gudt項目Data(26).mstrMemo1
-            Case 53, 54
-                lblMemo1.Text = gudt項目Data(27).mstrMemo1
-            Case 55, 56
-                lblMemo1.Text = gudt項目Data(28).mstrMemo1
-            Case 57, 58
-                lblMemo1.Text = gudt項目Data(29).mstrMemo1
-            Case 59, 60
-                lblMemo1.Text = gudt項目Data(30).mstrMemo1
+            Case C_店舗F, C_店舗T
+                lblMemo1.Text = gudt項目Data(C_店舗).mstrMemo1
+            Case C_年月F, C_年月T
+                lblMemo1.Text = gudt項目Data(C_年月).mstrMemo1
+            Case C_日付F, C_日付T
+                lblMemo1.Text = gudt項目Data(C_日付).mstrMemo1
+            Case C_大分F, C_大分T
+                lblMemo1.Text = gudt項目Data(C_大分).mstrMemo1
+            Case C_分類F, C_分類T
+                lblMemo1.Text = gudt項目Data(C_分類).mstrMemo1
+            Case C_部門F, C_部門T
+                lblMemo1.Text = gudt項目Data(C_部門).mstrMemo1
+            Case C_仕入先F, C_仕入先T
+                lblMemo1.Text = gudt項目Data(C_仕入先).mstrMemo1
+            Case C_メーカーF, C_メーカーT
+                lblMemo1.Text = gudt項目Data(C_メーカー).mstrMemo1
+            Case C_商品F, C_商品T
+                lblMemo1.Text = gudt項目Data(C_商品).mstrMemo1
+            Case C_得意先F, C_得意先T
+                lblMemo1.Text = gudt項目Data(C_得意先).mstrMemo1
+            Case C_担当者F, C_担当者T
+                lblMemo1.Text = gudt項目Data(C_担当者).mstrMemo1
+            Case C_クラスF, C_クラスT
+                lblMemo1.Text = gudt項目Data(C_クラス).mstrMemo1
+            Case C_委託F, C_委託T
+                lblMemo1.Text = gudt項目Data(C_委託).mstrMemo1
+            Case C_レポートF, C_レポートT
+                lblMemo1.Text = gudt項目Data(C_レポート).mstrMemo1
+            Case C_レジF, C_レジT
+                lblMemo1.Text = gudt項目Data(C_レジ).mstrMemo1
+            Case C_品番F, C_品番T
+                lblMemo1.Text = gudt項目Data(C_品番).mstrMemo1
+            Case C_カラーF, C_カラーT
+                lblMemo1.Text = gudt項目Data(C_カラー).mstrMemo1
+            Case C_サイズF, C_サイズT
+                lblMemo1.Text = gudt項目Data(C_サイズ).mstrMemo1
+            Case C_季節F, C_季節T
+                lblMemo1.Text = gudt項目Data(C_季節).mstrMemo1
+            Case C_年月日F, C_年月日T
+                lblMemo1.Text = gudt項目Data(C_年月日).mstrMemo1
+            Case C_年月日２F, C_年月日２T
+                lblMemo1.Text = gudt項目Data(C_年月日２).mstrMemo1
+            Case C_年月日３F, C_年月日３T
+                lblMemo1.Text = gudt項目Data(C_年月日３).mstrMemo1
+            Case C_年月日４F, C_年月日４T
+                lblMemo1.Text = gudt項目Data(C_年月日４).mstrMemo1
+            Case C_年月日５F, C_年月日５T
+                lblMemo1.Text = gudt項目Data(C_年月日５).mstrMemo1
+            Case C_カラー名称F, C_カラー名称T
+                lblMemo1.Text = gudt項目Data(C_カラー名称).mstrMemo1
+            Case C_サイズ名称F, C_サイズ名称T
+                lblMemo1.Text = gudt項目Data(C_サイズ名称).mstrMemo1
+            Case C_店舗１F, C_店舗１T
+                lblMemo1.Text = gudt項目Data(C_店舗１).mstrMemo1
+            Case C_テンダーF, C_テンダーT
+                lblMemo1.Text = gudt項目Data(C_テンダー).mstrMemo1
+            Case C_メーカーGPF, C_メーカーGPT
+                lblMemo1.Text = gudt項目Data(C_メーカーGP).mstrMemo1
+            Case C_売上時刻F, C_売上時刻T
+                lblMemo1.Text = gudt項目Data(C_売上時刻).mstrMemo1
             Case Else
         End Select
 
@@ -688,7 +688,7 @@ Partial Public Class mFrmプリント範囲
 
         strRtrn = ""
 
-        If gudt項目Data(8).mintFlag <> 1 Then
+        If gudt項目Data(C_メーカー).mintFlag <> 1 Then
             '使う事が赦された項目でないといけないのです
             fncmaker_Nm_Get = strRtrn
             Exit Function
@@ -721,7 +721,7 @@ Partial Public Class mFrmプリント範囲
         If mblnChk_Cancel = True Or txtメーカーFrom.NnsErrValue = True Then
         Else
             If txtメーカーFrom.Text = vbNullString Then
-                txtメーカーFrom.Text = gudt項目Data(8).mlngInitFrom
+                txtメーカーFrom.Text = gudt項目Data(C_メーカー).mlngInitFrom
                 lblメーカーNmFrom.Text = fncmaker_Nm_Get(txtメーカーFrom.Text)
                 mblnERR_On = True
             Else
@@ -763,7 +763,7 @@ Partial Public Class mFrmプリント範囲
         If mblnChk_Cancel = True Or txtメーカーTo.NnsErrValue = True Then
         Else
             If txtメーカーTo.Text = vbNullString Then
-                txtメーカーTo.Text = gudt項目Data(8).mlngInitTo
+                txtメーカーTo.Text = gudt項目Data(C_メーカー).mlngInitTo
                 lblメーカーNmTo.Text = fncmaker_Nm_Get(txtメーカーTo.Text)
                 mblnERR_On = True
             Else
@@ -799,7 +799,7 @@ Partial Public Class mFrmプリント範囲
         End If
     End Sub
     Private Sub txtメーカーFrom_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtメーカーFrom.KeyDown
-        If gudt項目Data(8).mintCopyFlag <> 1 Then
+        If gudt項目Data(C_メーカー).mintCopyFlag <> 1 Then
         ElseIf eventArgs.KeyCode = Keys.Enter Or eventArgs.KeyCode = Keys.Home Then
 
             If txtメーカーFrom.Text = vbNullString Then
@@ -819,10 +819,10 @@ Partial Public Class mFrmプリント範囲
     Private Sub lblメーカー_MouseClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblメーカー.MouseClick
         ' Flag 10 or 11 opens free selection instead of the range memo. A nonzero mintToTxtFlag
         ' makes the click do nothing.
-        If gudt項目Data(8).mintFlag = 10 Or gudt項目Data(8).mintFlag = 11 Then
+        If gudt項目Data(C_メーカー).mintFlag = 10 Or gudt項目Data(C_メーカー).mintFlag = 11 Then
             Call Subメーカー自由選択()
         Else
-            If gudt項目Data(8).mintToTxtFlag <> 0 Then
+            If gudt項目Data(C_メーカー).mintToTxtFlag <> 0 Then
             Else
                 ' Tag 15 is the maker pair (item 8), using the same two-tags-per-item rule.
                 ActiveControl.Tag = 15
@@ -833,14 +833,14 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cboメーカーFrom_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboメーカーFrom.DropDown
         With cboメーカーFrom
-            .SetBounds(gudt項目Data(8).mintPosX + C_Left_A, gudt項目Data(8).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+            .SetBounds(gudt項目Data(C_メーカー).mintPosX + C_Left_A, gudt項目Data(C_メーカー).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
             .MaxDropDownItems = 10
         End With
     End Sub
 
     Private Sub cboメーカーFrom_DropDownClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboメーカーFrom.DropDownClosed
         With cboメーカーFrom
-            .SetBounds(gudt項目Data(8).mintPosX + C_Left_B, gudt項目Data(8).mintPosY, 20, 20)
+            .SetBounds(gudt項目Data(C_メーカー).mintPosX + C_Left_B, gudt項目Data(C_メーカー).mintPosY, 20, 20)
             .Refresh()
         End With
         txtメーカーTo.Focus()
@@ -848,13 +848,13 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cboメーカーTo_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboメーカーTo.DropDown
         With cboメーカーTo
-            .SetBounds(gudt項目Data(8).mintPosX + C_Left_D, gudt項目Data(8).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+            .SetBounds(gudt項目Data(C_メーカー).mintPosX + C_Left_D, gudt項目Data(C_メーカー).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
             .MaxDropDownItems = 10
         End With
     End Sub
 
     Private Sub cboメーカーTo_DropDownClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboメーカーTo.DropDownClosed
-        cboメーカーTo.SetBounds(gudt項目Data(8).mintPosX + C_Left_E, gudt項目Data(8).mintPosY, 20, 20)
+        cboメーカーTo.SetBounds(gudt項目Data(C_メーカー).mintPosX + C_Left_E, gudt項目Data(C_メーカー).mintPosY, 20, 20)
         cboメーカーTo.Refresh()
         txtメーカーTo.Focus()
 
@@ -873,7 +873,7 @@ Partial Public Class mFrmプリント範囲
         txtメーカーFrom.Text = Format(CInt(drRow.Item("CD")), "########0")
         lblメーカーNmFrom.Text = CStr(drRow.Item("NM"))
 
-        If gudt項目Data(8).mintCopyFlag = 1 Then
+        If gudt項目Data(C_メーカー).mintCopyFlag = 1 Then
             txtメーカーTo.Text = txtメーカーFrom.Text
             lblメーカーNmTo.Text = lblメーカーNmFrom.Text
         End If
@@ -902,7 +902,7 @@ Partial Public Class mFrmプリント範囲
 
         strRtrn = ""
 
-        If gudt項目Data(15).mintFlag <> 1 Then
+        If gudt項目Data(C_レジ).mintFlag <> 1 Then
             '使う事が赦された項目でないといけないのです
             fncRegmf_Nm_Get = strRtrn
             Exit Function
@@ -937,7 +937,7 @@ Partial Public Class mFrmプリント範囲
             Call subgdtbRegmf_Nm_Get条件()
 
             If txtレジFrom.Text = vbNullString Then
-                txtレジFrom.Text = gudt項目Data(15).mlngInitFrom
+                txtレジFrom.Text = gudt項目Data(C_レジ).mlngInitFrom
                 lblレジNmFrom.Text = fncRegmf_Nm_Get(txtレジFrom.Text)
                 mblnERR_On = True
             Else

@@ -380,10 +380,10 @@ Partial Public Class mFrmプリント範囲
         '担当者名データセット
         subGetTantoNM()
         '商品マスタデータセット
-        If gudt項目Data(9).mintFlag = 1 Then
+        If gudt項目Data(C_商品).mintFlag = 1 Then
             subGetSyohnNM()
         End If
-        If gudt項目Data(10).mintFlag = 1 Then
+        If gudt項目Data(C_得意先).mintFlag = 1 Then
             subGetKmfNM()
         End If
         'クラスデータセット
@@ -429,66 +429,66 @@ Partial Public Class mFrmプリント範囲
         ' A Load that could not start has closed the form, and nothing is set up to show.
         If Me.IsDisposed Then Exit Sub
         'テキストボックス登録
-        cntTextBox(1) = txt店舗From                '店舗Ｆ
-        cntTextBox(3) = txt年月From                 '年月度
-        cntTextBox(5) = txt日付From                  '日付
-        cntTextBox(7) = txt大分類From                '大分類
-        cntTextBox(9) = txt分類From                 '分類
-        cntTextBox(11) = txt部門From                 '部門
-        cntTextBox(13) = txt仕入先From                '仕入先
-        cntTextBox(15) = txtメーカーFrom             'メーカー
-        cntTextBox(17) = txt商品From                 '商品
-        cntTextBox(19) = txt得意先From                '得意先
-        cntTextBox(21) = txt担当者From                '担当者
-        cntTextBox(23) = txtクラスFrom             'クラス
-        cntTextBox(25) = txt委託From                 '委託
-        cntTextBox(27) = txtレポートFrom              'レポート
-        cntTextBox(29) = txtレジFrom                 'レジ
-        cntTextBox(31) = txt品番From                 '品番
-        cntTextBox(33) = txtカラーFrom                'カラー
-        cntTextBox(35) = txtサイズFrom                'サイズ
-        cntTextBox(37) = txt季節From                 '季節
+        cntTextBox(C_店舗F) = txt店舗From                '店舗Ｆ
+        cntTextBox(C_年月F) = txt年月From                 '年月度
+        cntTextBox(C_日付F) = txt日付From                  '日付
+        cntTextBox(C_大分F) = txt大分類From                '大分類
+        cntTextBox(C_分類F) = txt分類From                 '分類
+        cntTextBox(C_部門F) = txt部門From                 '部門
+        cntTextBox(C_仕入先F) = txt仕入先From                '仕入先
+        cntTextBox(C_メーカーF) = txtメーカーFrom             'メーカー
+        cntTextBox(C_商品F) = txt商品From                 '商品
+        cntTextBox(C_得意先F) = txt得意先From                '得意先
+        cntTextBox(C_担当者F) = txt担当者From                '担当者
+        cntTextBox(C_クラスF) = txtクラスFrom             'クラス
+        cntTextBox(C_委託F) = txt委託From                 '委託
+        cntTextBox(C_レポートF) = txtレポートFrom              'レポート
+        cntTextBox(C_レジF) = txtレジFrom                 'レジ
+        cntTextBox(C_品番F) = txt品番From                 '品番
+        cntTextBox(C_カラーF) = txtカラーFrom                'カラー
+        cntTextBox(C_サイズF) = txtサイズFrom                'サイズ
+        cntTextBox(C_季節F) = txt季節From                 '季節
         cntTextBox(C_年月日F) = txt年月日From                '年月日
-        cntTextBox(41) = txt年月日２From                    '年月日２
-        cntTextBox(43) = txt年月日３From                    '年月日３
-        cntTextBox(45) = txt年月日４From                    '年月日４
-        cntTextBox(47) = txt年月日５From                    '年月日５
+        cntTextBox(C_年月日２F) = txt年月日２From                    '年月日２
+        cntTextBox(C_年月日３F) = txt年月日３From                    '年月日３
+        cntTextBox(C_年月日４F) = txt年月日４From                    '年月日４
+        cntTextBox(C_年月日５F) = txt年月日５From                    '年月日５
         cntTextBox(C_カラー名称F) = txtカラー名称From              'カラー名称
-        cntTextBox(51) = txtサイズ名称From
-        cntTextBox(53) = txt店舗１From              '店舗
-        cntTextBox(55) = txtテンダーFrom
-        cntTextBox(57) = txtメーカーGPFrom             'メーカーGP
+        cntTextBox(C_サイズ名称F) = txtサイズ名称From
+        cntTextBox(C_店舗１F) = txt店舗１From              '店舗
+        cntTextBox(C_テンダーF) = txtテンダーFrom
+        cntTextBox(C_メーカーGPF) = txtメーカーGPFrom             'メーカーGP
         cntTextBox(C_売上時刻F) = txtUTimeFrom             '売上時刻
 
-        cntTextBox(2) = txt店舗To                  '店舗Ｔ
-        cntTextBox(4) = txt年月To                   '年月度
-        cntTextBox(6) = txt日付To                  '日付
-        cntTextBox(8) = txt大分類To                '大分類
-        cntTextBox(10) = txt分類To                 '分類
-        cntTextBox(12) = txt部門To                 '部門
-        cntTextBox(14) = txt仕入先To                '仕入先
-        cntTextBox(16) = txtメーカーTo             'メーカー
-        cntTextBox(18) = txt商品To                 '商品
-        cntTextBox(20) = txt得意先To                '得意先
-        cntTextBox(22) = txt担当者To                '担当者
-        cntTextBox(24) = txtクラスTo             'クラス
-        cntTextBox(26) = txt委託To                 '委託
-        cntTextBox(28) = txtレポートTo              'レポート
-        cntTextBox(30) = txtレジTo                 'レジ
-        cntTextBox(32) = txt品番to                 '品番
-        cntTextBox(34) = txtカラーTo                'カラー
-        cntTextBox(36) = txtサイズTo                'サイズ
-        cntTextBox(38) = txt季節To                 '季節
+        cntTextBox(C_店舗T) = txt店舗To                  '店舗Ｔ
+        cntTextBox(C_年月T) = txt年月To                   '年月度
+        cntTextBox(C_日付T) = txt日付To                  '日付
+        cntTextBox(C_大分T) = txt大分類To                '大分類
+        cntTextBox(C_分類T) = txt分類To                 '分類
+        cntTextBox(C_部門T) = txt部門To                 '部門
+        cntTextBox(C_仕入先T) = txt仕入先To                '仕入先
+        cntTextBox(C_メーカーT) = txtメーカーTo             'メーカー
+        cntTextBox(C_商品T) = txt商品To                 '商品
+        cntTextBox(C_得意先T) = txt得意先To                '得意先
+        cntTextBox(C_担当者T) = txt担当者To                '担当者
+        cntTextBox(C_クラスT) = txtクラスTo             'クラス
+        cntTextBox(C_委託T) = txt委託To                 '委託
+        cntTextBox(C_レポートT) = txtレポートTo              'レポート
+        cntTextBox(C_レジT) = txtレジTo                 'レジ
+        cntTextBox(C_品番T) = txt品番to                 '品番
+        cntTextBox(C_カラーT) = txtカラーTo                'カラー
+        cntTextBox(C_サイズT) = txtサイズTo                'サイズ
+        cntTextBox(C_季節T) = txt季節To                 '季節
         cntTextBox(C_年月日T) = txt年月日To                '年月日
-        cntTextBox(42) = txt年月日２To                    '年月日２
-        cntTextBox(44) = txt年月日３To                    '年月日３
-        cntTextBox(46) = txt年月日４To                    '年月日４
-        cntTextBox(48) = txt年月日５To                    '年月日５
+        cntTextBox(C_年月日２T) = txt年月日２To                    '年月日２
+        cntTextBox(C_年月日３T) = txt年月日３To                    '年月日３
+        cntTextBox(C_年月日４T) = txt年月日４To                    '年月日４
+        cntTextBox(C_年月日５T) = txt年月日５To                    '年月日５
         cntTextBox(C_カラー名称T) = txtカラー名称To              'カラー名称
-        cntTextBox(52) = txtサイズ名称To
-        cntTextBox(54) = txt店舗１To              '店舗
-        cntTextBox(56) = txtテンダーTo
-        cntTextBox(58) = txtメーカーGPTo             'メーカーGP
+        cntTextBox(C_サイズ名称T) = txtサイズ名称To
+        cntTextBox(C_店舗１T) = txt店舗１To              '店舗
+        cntTextBox(C_テンダーT) = txtテンダーTo
+        cntTextBox(C_メーカーGPT) = txtメーカーGPTo             'メーカーGP
         cntTextBox(C_売上時刻T) = txtUTimeTo             '売上時刻
 
         cntTextBox(C_店舗Free) = txt店舗Free              '店舗Free

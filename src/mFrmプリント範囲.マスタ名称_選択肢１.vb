@@ -9,7 +9,7 @@ Partial Public Class mFrmプリント範囲
         Dim intWork As Integer
 
         Select Case mintTag
-            Case 3
+            Case C_年月F
                 ' Picked dates are routed by mintTag: 3/4 are the year-month From/To, 5/6 the date
                 ' pair, and 39..48 the five extra date pairs, with odd for From and even for To.
                 ' Example: 2024-03-15 becomes "202403", then the Integer 202403, then the text
@@ -20,7 +20,7 @@ Partial Public Class mFrmプリント範囲
                 Call subSYyyyMm_To_SDate()
                 ' When the To box of this item is not used (mintToTxtFlag 0), the To month mirrors
                 ' From so the range is that single month.
-                If gudt項目Data(2).mintToTxtFlag = 0 Then
+                If gudt項目Data(C_年月).mintToTxtFlag = 0 Then
                     txt年月To.Text = txt年月From.Text
                     Call subEYyyyMm_To_EDate()
                 End If
@@ -30,89 +30,89 @@ Partial Public Class mFrmプリント範囲
                 txt年月From.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 4
+            Case C_年月T
                 intWork = Format(dtmOutdate, "yyyyMM")
                 txt年月To.Text = Format(intWork, "0000/00")
                 Call subEYyyyMm_To_EDate()
                 txt年月To.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 5
+            Case C_日付F
                 txt日付From.Text = Format(dtmOutdate, "yyyy/MM/dd")
                 ' With mintCopyFlag 1, the To date follows the From date. The same rule applies to
                 ' each extra date pair through items 20 to 24.
-                If gudt項目Data(3).mintCopyFlag = 1 Then
+                If gudt項目Data(C_日付).mintCopyFlag = 1 Then
                     txt日付To.Text = txt日付From.Text
                 End If
                 txt日付From.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 6
+            Case C_日付T
                 txt日付To.Text = Format(dtmOutdate, "yyyy/MM/dd")
                 txt日付To.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 39
+            Case C_年月日F
                 txt年月日From.Text = Format(dtmOutdate, "yyyy/MM/dd")
-                If gudt項目Data(20).mintCopyFlag = 1 Then
+                If gudt項目Data(C_年月日).mintCopyFlag = 1 Then
                     txt年月日To.Text = txt年月日From.Text
                 End If
                 txt年月日From.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 40
+            Case C_年月日T
                 txt年月日To.Text = Format(dtmOutdate, "yyyy/MM/dd")
                 txt年月日To.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 41
+            Case C_年月日２F
                 txt年月日２From.Text = Format(dtmOutdate, "yyyy/MM/dd")
-                If gudt項目Data(21).mintCopyFlag = 1 Then
+                If gudt項目Data(C_年月日２).mintCopyFlag = 1 Then
                     txt年月日２To.Text = txt年月日２From.Text
                 End If
                 txt年月日２From.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 42
+            Case C_年月日２T
                 txt年月日２To.Text = Format(dtmOutdate, "yyyy/MM/dd")
                 txt年月日２To.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 43
+            Case C_年月日３F
                 txt年月日３From.Text = Format(dtmOutdate, "yyyy/MM/dd")
-                If gudt項目Data(22).mintCopyFlag = 1 Then
+                If gudt項目Data(C_年月日３).mintCopyFlag = 1 Then
                     txt年月日３To.Text = txt年月日３From.Text
                 End If
                 txt年月日３From.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 44
+            Case C_年月日３T
                 txt年月日３To.Text = Format(dtmOutdate, "yyyy/MM/dd")
                 txt年月日３To.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 45
+            Case C_年月日４F
                 txt年月日４From.Text = Format(dtmOutdate, "yyyy/MM/dd")
-                If gudt項目Data(23).mintCopyFlag = 1 Then
+                If gudt項目Data(C_年月日４).mintCopyFlag = 1 Then
                     txt年月日４To.Text = txt年月日４From.Text
                 End If
                 txt年月日４From.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 46
+            Case C_年月日４T
                 txt年月日４To.Text = Format(dtmOutdate, "yyyy/MM/dd")
                 txt年月日４To.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 47
+            Case C_年月日５F
                 txt年月日５From.Text = Format(dtmOutdate, "yyyy/MM/dd")
-                If gudt項目Data(24).mintCopyFlag = 1 Then
+                If gudt項目Data(C_年月日５).mintCopyFlag = 1 Then
                     txt年月日５To.Text = txt年月日５From.Text
                 End If
                 txt年月日５From.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
 
-            Case 48
+            Case C_年月日５T
                 txt年月日５To.Text = Format(dtmOutdate, "yyyy/MM/dd")
                 txt年月日５To.Focus()
                 Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
@@ -207,7 +207,7 @@ Partial Public Class mFrmプリント範囲
         With gobjSiire
             .mintKAISYA = gintIni会社
             ' Item 7 with home 81 switches the supplier list to the 帳合 query.
-            If gudt項目Data(7).mintHome = 81 Then
+            If gudt項目Data(C_仕入先).mintHome = 81 Then
                 Call .fncSQL_DataTable_DataGridIndex_Get帳合(gdtbSiire)
             Else
                 Call .fncSQL_DataTable_Index_Get(gdtbSiire)
@@ -293,7 +293,7 @@ Partial Public Class mFrmプリント範囲
             ' When the category item is off (flag 0), or has no To box and From 0, the range 0..9999
             ' is used. Otherwise the From and To boxes give the bounds. CInt throws on blank or
             ' non-numeric text.
-            If gudt項目Data(5).mintFlag = 0 Then '分類
+            If gudt項目Data(C_分類).mintFlag = 0 Then '分類
                 intK分類min = 0
                 intk分類ｍax = 9999
             ElseIf txt分類To.Visible = False And CInt(txt分類From.Text) = 0 Then
@@ -308,7 +308,7 @@ Partial Public Class mFrmプリント範囲
             End If
             ' For departments, a hidden To box means a single code. A From value of 0 widens it to
             ' 0..9999, e.g. From "12" gives 12..12 and From "0" gives 0..9999.
-            If gudt項目Data(6).mintFlag = 0 Then '部門
+            If gudt項目Data(C_部門).mintFlag = 0 Then '部門
                 intK部門min = 0
                 intK部門max = 9999
             ElseIf txt部門To.Visible = False Then
@@ -458,7 +458,7 @@ Partial Public Class mFrmプリント範囲
             If gblnSNAME_Home_get = False Then
                 .mintMain = 8
             Else
-                .mintMain = gudt項目Data(17).mintHome Mod 100
+                .mintMain = gudt項目Data(C_カラー).mintHome Mod 100
             End If
             Call .fncSNAME_DataTable_Get_NM(gdtbColor)
         End With
@@ -478,7 +478,7 @@ Partial Public Class mFrmプリント範囲
             If gblnSNAME_Home_get = False Then
                 .mintMain = 6
             Else
-                .mintMain = gudt項目Data(18).mintHome Mod 100
+                .mintMain = gudt項目Data(C_サイズ).mintHome Mod 100
             End If
             Call .fncSNAME_DataTable_Get_NM(gdtbSize)
         End With
@@ -498,7 +498,7 @@ Partial Public Class mFrmプリント範囲
             If gblnSNAME_Home_get = False Then
                 .mintMain = 3
             Else
-                .mintMain = gudt項目Data(19).mintHome Mod 100
+                .mintMain = gudt項目Data(C_季節).mintHome Mod 100
 
             End If
             Call .fncSNAME_DataTable_Get_NM(gdtbKisetu)
@@ -510,7 +510,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub subGetTenderNM()
         Dim arrDtclmPrimaryKey(0) As DataColumn
 
-        ' gudt項目Data(28) is read below, so this runs only when the array has more than 28 entries.
+        ' gudt項目Data(C_テンダー) is read below, so this runs only when the array has more than 28 entries.
         ' Otherwise gdtbTender gets no columns at all.
         If gudt項目Data.Length > 28 Then
 
@@ -523,7 +523,7 @@ Partial Public Class mFrmプリント範囲
                 If gblnSNAME_Home_get = False Then
                     .mintMain = 7
                 Else
-                    .mintMain = gudt項目Data(28).mintHome Mod 100
+                    .mintMain = gudt項目Data(C_テンダー).mintHome Mod 100
                 End If
                 Call .fncSNAME_DataTable_Get_NM(gdtbTender)
             End With
@@ -548,7 +548,7 @@ Partial Public Class mFrmプリント範囲
             If gblnSNAME_Home_get = False Then
                 .mintMain = 36
             Else
-                .mintMain = gudt項目Data(29).mintHome Mod 100
+                .mintMain = gudt項目Data(C_メーカーGP).mintHome Mod 100
 
             End If
             Call .fncSNAME_DataTable_Get_NM(gdtbMakerGp)

@@ -38,7 +38,7 @@ Partial Public Class mFrmプリント範囲
             ' In VB, comparing a string to Nothing is also true for an empty string, so a blank
             ' field takes this branch.
             If txtレジTo.Text = Nothing Then
-                txtレジTo.Text = gudt項目Data(15).mlngInitTo
+                txtレジTo.Text = gudt項目Data(C_レジ).mlngInitTo
                 lblレジNmTo.Text = fncRegmf_Nm_Get(txtレジTo.Text)
                 ' This marks that a default was filled in. The order check below overwrites the
                 ' flag whenever it runs.
@@ -91,7 +91,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub txtレジFrom_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtレジFrom.KeyDown
         '処理概要：キー情報コントロールキー押下時
 
-        If gudt項目Data(15).mintCopyFlag = 1 Then
+        If gudt項目Data(C_レジ).mintCopyFlag = 1 Then
             If e.KeyCode = Keys.Enter Then
                 If txtレジFrom.Text <> Nothing Then
                     If txtレジFrom.Text <> "0" Then
@@ -106,11 +106,11 @@ Partial Public Class mFrmプリント範囲
     Private Sub lblレジ_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblレジ.MouseClick
         '処理概要：キー情報ラベルマウスボタンクリック
 
-        If gudt項目Data(15).mintFlag = 10 Or gudt項目Data(15).mintFlag = 11 Then
+        If gudt項目Data(C_レジ).mintFlag = 10 Or gudt項目Data(C_レジ).mintFlag = 11 Then
             Subレジ自由選択()
         Else
             ' A ToTxtFlag of 1 disables the lookup here. Any other value opens it with Tag 29.
-            If gudt項目Data(15).mintToTxtFlag = 1 Then
+            If gudt項目Data(C_レジ).mintToTxtFlag = 1 Then
                 Exit Sub
             Else
                 Me.ActiveControl.Tag = 29
@@ -127,7 +127,7 @@ Partial Public Class mFrmプリント範囲
         ' positions in that table.
         subGdtbRegmf_To_cboレジ()
         ' The combo is widened to full size while the list is open.
-        cboレジFrom.SetBounds(gudt項目Data(15).mintPosX + C_Left_A, gudt項目Data(15).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cboレジFrom.SetBounds(gudt項目Data(C_レジ).mintPosX + C_Left_A, gudt項目Data(C_レジ).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 
         cboレジFrom.MaxDropDownItems = 10
     End Sub
@@ -138,7 +138,7 @@ Partial Public Class mFrmプリント範囲
     ''' </summary>
     Private Sub cboレジFrom_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboレジFrom.DropDownClosed
         '処理概要：コンボボックス非表示
-        cboレジFrom.SetBounds(gudt項目Data(15).mintPosX + C_Left_B, gudt項目Data(15).mintPosY, 20, 20)
+        cboレジFrom.SetBounds(gudt項目Data(C_レジ).mintPosX + C_Left_B, gudt項目Data(C_レジ).mintPosY, 20, 20)
         cboレジFrom.Refresh()
 
         ' After choosing From, input moves on to the To field.
@@ -149,13 +149,13 @@ Partial Public Class mFrmプリント範囲
         '処理概要：コンボボックス表示
         subgdtbRegmf_Nm_Get条件()
         subGdtbRegmf_To_cboレジ()
-        cboレジTo.SetBounds(gudt項目Data(15).mintPosX + C_Left_D, gudt項目Data(15).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cboレジTo.SetBounds(gudt項目Data(C_レジ).mintPosX + C_Left_D, gudt項目Data(C_レジ).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cboレジTo.MaxDropDownItems = 10
     End Sub
 
     Private Sub cboレジTo_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboレジTo.DropDownClosed
         '処理概要：コンボボックス非表示
-        cboレジTo.SetBounds(gudt項目Data(15).mintPosX + C_Left_E, gudt項目Data(15).mintPosY, 20, 20)
+        cboレジTo.SetBounds(gudt項目Data(C_レジ).mintPosX + C_Left_E, gudt項目Data(C_レジ).mintPosY, 20, 20)
         cboレジTo.Refresh()
 
         txtレジTo.Focus()
@@ -180,7 +180,7 @@ Partial Public Class mFrmプリント範囲
         lblレジNmFrom.Text = drwDataRow("NM")
 
         '項目数が１つの時、コピー
-        If gudt項目Data(15).mintCopyFlag = 1 Then
+        If gudt項目Data(C_レジ).mintCopyFlag = 1 Then
             txtレジTo.Text = txtレジFrom.Text
             lblレジNmTo.Text = lblレジNmFrom.Text
         End If
@@ -215,7 +215,7 @@ Partial Public Class mFrmプリント範囲
         If mblnChk_Cancel = False And txtレポートFrom.NnsErrValue = False Then
 
             If txtレポートFrom.Text = Nothing Then
-                txtレポートFrom.Text = gudt項目Data(14).mlngInitFrom
+                txtレポートFrom.Text = gudt項目Data(C_レポート).mlngInitFrom
                 mblnERR_On = True
             End If
 
@@ -223,7 +223,7 @@ Partial Public Class mFrmプリント範囲
             If txtレポートFrom.Text = "0" Then
 
             Else
-                If gudt項目Data(14).mintCopyFlag = 1 Then
+                If gudt項目Data(C_レポート).mintCopyFlag = 1 Then
                     txtレポートTo.Text = txtレポートFrom.Text
                 End If
             End If
@@ -252,7 +252,7 @@ Partial Public Class mFrmプリント範囲
         If mblnChk_Cancel = False And txtレポートTo.NnsErrValue = False Then
 
             If txtレポートTo.Text = Nothing Then
-                txtレポートTo.Text = gudt項目Data(14).mlngInitTo
+                txtレポートTo.Text = gudt項目Data(C_レポート).mlngInitTo
                 ' This flag is overwritten by the order check just below. CInt throws on
                 ' non-numeric text or on values beyond the Integer range.
                 mblnERR_On = True
@@ -301,7 +301,7 @@ Partial Public Class mFrmプリント範囲
 
         fncSiire_Nm_Get = ""
 
-        If gudt項目Data(7).mintFlag = 1 Then
+        If gudt項目Data(C_仕入先).mintFlag = 1 Then
 
 
             Key(0) = intCd
@@ -333,7 +333,7 @@ Partial Public Class mFrmプリント範囲
         If mblnChk_Cancel = False And txt仕入先From.NnsErrValue = False Then
 
             If txt仕入先From.Text = Nothing Then
-                txt仕入先From.Text = gudt項目Data(7).mlngInitFrom
+                txt仕入先From.Text = gudt項目Data(C_仕入先).mlngInitFrom
 
                 ' Passing the text to this Integer parameter converts it, so non-numeric text
                 ' throws here.
@@ -386,7 +386,7 @@ Partial Public Class mFrmプリント範囲
         If mblnChk_Cancel = False And txt仕入先To.NnsErrValue = False Then
 
             If txt仕入先To.Text = Nothing Then
-                txt仕入先To.Text = gudt項目Data(7).mlngInitTo
+                txt仕入先To.Text = gudt項目Data(C_仕入先).mlngInitTo
                 lbl仕入先NmTo.Text = fncSiire_Nm_Get(txt仕入先To.Text)
                 mblnERR_On = True
             Else
@@ -421,7 +421,7 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub txt仕入先From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt仕入先From.KeyDown
         '処理概要：キー情報コントロールキー押下時
-        If gudt項目Data(7).mintCopyFlag = 1 Then
+        If gudt項目Data(C_仕入先).mintCopyFlag = 1 Then
             ' Unlike the other fields, Home also requests the copy.
             If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Home Then
                 If txt仕入先From.Text <> Nothing Then
@@ -438,13 +438,13 @@ Partial Public Class mFrmプリント範囲
     Private Sub lbl仕入先_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl仕入先.MouseClick
         '処理概要：キー情報ラベルマウスボタンクリック
 
-        If gudt項目Data(7).mintFlag = 10 Or gudt項目Data(7).mintFlag = 11 Then
+        If gudt項目Data(C_仕入先).mintFlag = 10 Or gudt項目Data(C_仕入先).mintFlag = 11 Then
             Sub仕入先自由選択()
 
         Else
             ' Only a ToTxtFlag of 0 opens the lookup. The register label opens it for any value
             ' other than 1.
-            If gudt項目Data(7).mintToTxtFlag = 0 Then
+            If gudt項目Data(C_仕入先).mintToTxtFlag = 0 Then
                 Me.ActiveControl.Tag = 13
                 subタグ処理()
             End If
@@ -459,14 +459,14 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo仕入先From_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo仕入先from.DropDown
         '処理概要：コンボボックス表示
 
-        cbo仕入先from.SetBounds(gudt項目Data(7).mintPosX + C_Left_A, gudt項目Data(7).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo仕入先from.SetBounds(gudt項目Data(C_仕入先).mintPosX + C_Left_A, gudt項目Data(C_仕入先).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo仕入先from.MaxDropDownItems = 10
     End Sub
 
     Private Sub cbo仕入先From_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo仕入先from.DropDownClosed
         '処理概要：コンボボックス非表示
 
-        cbo仕入先from.SetBounds(gudt項目Data(7).mintPosX + C_Left_B, gudt項目Data(7).mintPosY, 20, 20)
+        cbo仕入先from.SetBounds(gudt項目Data(C_仕入先).mintPosX + C_Left_B, gudt項目Data(C_仕入先).mintPosY, 20, 20)
         cbo仕入先from.Refresh()
 
         txt仕入先To.Focus()
@@ -475,14 +475,14 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo仕入先To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo仕入先To.DropDown
         '処理概要：コンボボックス表示
 
-        cbo仕入先To.SetBounds(gudt項目Data(7).mintPosX + C_Left_D, gudt項目Data(7).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo仕入先To.SetBounds(gudt項目Data(C_仕入先).mintPosX + C_Left_D, gudt項目Data(C_仕入先).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo仕入先To.MaxDropDownItems = 10
     End Sub
 
     Private Sub cbo仕入先To_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo仕入先To.DropDownClosed
         '処理概要：コンボボックス非表示
 
-        cbo仕入先To.SetBounds(gudt項目Data(7).mintPosX + C_Left_E, gudt項目Data(7).mintPosY, 20, 20)
+        cbo仕入先To.SetBounds(gudt項目Data(C_仕入先).mintPosX + C_Left_E, gudt項目Data(C_仕入先).mintPosY, 20, 20)
         cbo仕入先To.Refresh()
 
         txt仕入先To.Focus()
@@ -505,7 +505,7 @@ Partial Public Class mFrmプリント範囲
         RaiseEvent Frmプリント範囲_TxtIn(13)
 
         '項目数が１つの時、コピー
-        If gudt項目Data(7).mintCopyFlag = 1 Then
+        If gudt項目Data(C_仕入先).mintCopyFlag = 1 Then
             txt仕入先To.Text = txt仕入先From.Text
             lbl仕入先NmTo.Text = lbl仕入先NmFrom.Text
         End If
@@ -561,7 +561,7 @@ Partial Public Class mFrmプリント範囲
 
                 ' This copy is made before normalisation. The later copy replaces it with the
                 ' normalised form.
-                If gudt項目Data(2).mintToTxtFlag = 0 Then
+                If gudt項目Data(C_年月).mintToTxtFlag = 0 Then
                     txt年月To.Text = txt年月From.Text
                 End If
                 mblnERR_On = False
@@ -576,7 +576,7 @@ Partial Public Class mFrmプリント範囲
             Call subSYyyyMm_To_SDate()
 
             ' The copy is made after normalisation so that To and 日付To follow the cleaned From.
-            If gudt項目Data(2).mintToTxtFlag = 0 Then
+            If gudt項目Data(C_年月).mintToTxtFlag = 0 Then
                 txt年月To.Text = txt年月From.Text
                 subEYyyyMm_To_EDate()
             End If
@@ -602,7 +602,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub txt年月From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt年月From.KeyDown
         '処理概要：キー情報コントロールキー押下時
 
-        If gudt項目Data(2).mintCopyFlag = 1 Then
+        If gudt項目Data(C_年月).mintCopyFlag = 1 Then
             If e.KeyCode = Keys.Enter Then
                 If txt年月From.Text <> Nothing Then
                     ' Removing "/" and appending day 01 turns "1234/05" into "1234/05/01" for
@@ -679,7 +679,7 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub lbl年月_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl年月.MouseClick
         '処理概要：キー情報ラベルマウスボタンクリック
-        If gudt項目Data(2).mintToTxtFlag = 1 Then
+        If gudt項目Data(C_年月).mintToTxtFlag = 1 Then
             Exit Sub
         Else
             Me.ActiveControl.Tag = 3
@@ -820,7 +820,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub txt日付From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt日付From.KeyDown
         '処理概要：キー情報コントロールキー押下時
 
-        If gudt項目Data(3).mintCopyFlag = 1 Then
+        If gudt項目Data(C_日付).mintCopyFlag = 1 Then
             If e.KeyCode = Keys.Enter Then
                 If txt日付From.Text <> Nothing Then
                     ' "0000/00/00" counts as empty and does not request a copy. Non-numeric text
@@ -895,7 +895,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub lbl日付_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl日付.MouseClick
         '処理概要：キー情報ラベルマウスボタンクリック
 
-        If gudt項目Data(3).mintToTxtFlag = 1 Then
+        If gudt項目Data(C_日付).mintToTxtFlag = 1 Then
             Exit Sub
         Else
             Me.ActiveControl.Tag = 5
@@ -929,7 +929,7 @@ Partial Public Class mFrmプリント範囲
 
         fncBunri_Nm_Get = ""
 
-        If gudt項目Data(5).mintFlag = 1 Then
+        If gudt項目Data(C_分類).mintFlag = 1 Then
 
             Key(0) = intCd
             ' As with gdtbSiire, Find needs a single-column primary key on gdtbBunri.

@@ -28,7 +28,7 @@ Partial Public Class mFrmプリント範囲
                 '---------------------------------------------
                 '   初期値を表示
                 '---------------------------------------------
-                Me.txt分類From.Text = gudt項目Data(5).mlngInitFrom
+                Me.txt分類From.Text = gudt項目Data(C_分類).mlngInitFrom
 
                 Me.lbl分類NmFrom.Text = fncBunri_Nm_Get(Me.txt分類From.Text)
 
@@ -97,7 +97,7 @@ Partial Public Class mFrmプリント範囲
                 '---------------------------------------------
                 '   初期値
                 '---------------------------------------------
-                Me.txt分類To.Text = gudt項目Data(5).mlngInitTo
+                Me.txt分類To.Text = gudt項目Data(C_分類).mlngInitTo
                 Me.lbl分類NmTo.Text = fncBunri_Nm_Get(Me.txt分類To.Text)
 
                 '未入力が認められないとき
@@ -156,7 +156,7 @@ Partial Public Class mFrmプリント範囲
 
         ' Only the category From field also treats Home as a copy trigger. The product and date
         ' From fields react to Enter alone.
-        If gudt項目Data(5).mintCopyFlag = 1 Then
+        If gudt項目Data(C_分類).mintCopyFlag = 1 Then
             If (e.KeyCode = System.Windows.Forms.Keys.Enter) Or (e.KeyCode = System.Windows.Forms.Keys.Home) Then
                 '   複写フラグが１（ON）のとき
                 '   コントロールがTextBox1で,かつ、テキストが空でも「0」でもないとき
@@ -178,7 +178,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub lbl分類_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl分類.MouseClick
 
         ' When mintToTxtFlag is 1, clicking the label does nothing.
-        If gudt項目Data(5).mintToTxtFlag = 1 Then      '.mintToTxtFlagが1のとき
+        If gudt項目Data(C_分類).mintToTxtFlag = 1 Then      '.mintToTxtFlagが1のとき
         Else                                          '.mintToTxtFlagが1でない
             ' A label cannot take focus, so the tag is set on whichever input control currently
             ' has it.
@@ -198,7 +198,7 @@ Partial Public Class mFrmプリント範囲
         ' While the list is open the combo is widened to C_ComboBoxWidth. On close it shrinks back
         ' to a 20×20 button. From uses offsets C_Left_A and C_Left_B, and To uses C_Left_D and
         ' C_Left_E.
-        cbo分類From.SetBounds((gudt項目Data(5).mintPosX + C_Left_A), gudt項目Data(5).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo分類From.SetBounds((gudt項目Data(C_分類).mintPosX + C_Left_A), gudt項目Data(C_分類).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo分類From.MaxDropDownItems = 10
 
     End Sub
@@ -212,7 +212,7 @@ Partial Public Class mFrmプリント範囲
 
         ' This restores the collapsed 20×20 size at the button position. The height passed is 20
         ' in both states.
-        cbo分類From.SetBounds((gudt項目Data(5).mintPosX + C_Left_B), gudt項目Data(5).mintPosY, 20, 20)
+        cbo分類From.SetBounds((gudt項目Data(C_分類).mintPosX + C_Left_B), gudt項目Data(C_分類).mintPosY, 20, 20)
 
         cbo分類From.Refresh()
 
@@ -228,7 +228,7 @@ Partial Public Class mFrmプリント範囲
     '//========================================================================
     Private Sub cbo分類To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo分類To.DropDown
 
-        cbo分類To.SetBounds((gudt項目Data(5).mintPosX + C_Left_D), gudt項目Data(5).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo分類To.SetBounds((gudt項目Data(C_分類).mintPosX + C_Left_D), gudt項目Data(C_分類).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo分類To.MaxDropDownItems = 10
 
     End Sub
@@ -240,7 +240,7 @@ Partial Public Class mFrmプリント範囲
     '//========================================================================
     Private Sub cbo分類To_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo分類To.DropDownClosed
 
-        cbo分類To.SetBounds((gudt項目Data(5).mintPosX + C_Left_E), gudt項目Data(5).mintPosY, 20, 20)
+        cbo分類To.SetBounds((gudt項目Data(C_分類).mintPosX + C_Left_E), gudt項目Data(C_分類).mintPosY, 20, 20)
 
         cbo分類To.Refresh()
 
@@ -277,7 +277,7 @@ Partial Public Class mFrmプリント範囲
 
         ' Picking from the list copies into To immediately when the copy flag is 1, with no Enter
         ' key needed.
-        If gudt項目Data(5).mintCopyFlag = 1 Then      '.mintCopyFlagが1のとき
+        If gudt項目Data(C_分類).mintCopyFlag = 1 Then      '.mintCopyFlagが1のとき
             Me.txt分類To.Text = Me.txt分類From.Text
             Me.lbl分類NmTo.Text = Me.lbl分類NmFrom.Text
         End If
@@ -356,9 +356,9 @@ Partial Public Class mFrmプリント範囲
             If gintIni処理店舗 = 99999 Then
 
                 ' A single-store lookup needs both an equal From and To store and
-                ' gudt項目Data(1).mintFlag = 1.
+                ' gudt項目Data(C_店舗).mintFlag = 1.
                 If CInt(txt店舗From.Text) = CInt(txt店舗To.Text) And _
-                    gudt項目Data(1).mintFlag = 1 Then
+                    gudt項目Data(C_店舗).mintFlag = 1 Then
 
                     .mintTenpo = CInt(txt店舗From.Text)
                     .mlngCd = lngCd
@@ -443,7 +443,7 @@ Partial Public Class mFrmプリント範囲
                 '---------------------------------------------
                 '   初期値を表示
                 '---------------------------------------------
-                Me.txt商品From.Text = gudt項目Data(9).mlngInitFrom
+                Me.txt商品From.Text = gudt項目Data(C_商品).mlngInitFrom
 
                 Me.lbl商品NmFrom.Text = fncSyohn_Nm_Get(CLng(txt商品From.Text))
 
@@ -501,7 +501,7 @@ Partial Public Class mFrmプリント範囲
                 '---------------------------------------------
                 '   初期値
                 '---------------------------------------------
-                Me.txt商品To.Text = gudt項目Data(9).mlngInitTo
+                Me.txt商品To.Text = gudt項目Data(C_商品).mlngInitTo
 
                 Me.lbl商品NmTo.Text = fncSyohn_Nm_Get(CLng(txt商品To.Text))
 
@@ -546,7 +546,7 @@ Partial Public Class mFrmプリント範囲
     '//========================================================================
     Private Sub txt商品From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt商品From.KeyDown
 
-        If gudt項目Data(9).mintCopyFlag = 1 Then
+        If gudt項目Data(C_商品).mintCopyFlag = 1 Then
             If e.KeyCode = System.Windows.Forms.Keys.Enter Then
                 '   複写フラグが１（ON）のとき
                 '   コントロールがTextBox1で,かつ、テキストが空でも「0」でもないとき
@@ -569,9 +569,9 @@ Partial Public Class mFrmプリント範囲
 
         ' When only the From side is in use, the label opens the free product selection instead of
         ' tag processing.
-        If gudt項目Data(9).mintFlag = 10 Then 'FromだけON
+        If gudt項目Data(C_商品).mintFlag = 10 Then 'FromだけON
             Call Sub商品自由選択()
-        ElseIf gudt項目Data(9).mintToTxtFlag = 1 Then      '.mintToTxtFlagが1のとき
+        ElseIf gudt項目Data(C_商品).mintToTxtFlag = 1 Then      '.mintToTxtFlagが1のとき
         Else                                          '.mintToTxtFlagが1でない
             Me.ActiveControl.Tag = 17                   'タグフラグの設定
             Call subタグ処理() '*17
@@ -590,7 +590,7 @@ Partial Public Class mFrmプリント範囲
         ' contents can differ between openings.
         Call subgdtbSyohn_Nm_Get条件()
         Call subGdtbSyohn_To_cbo商品()
-        Cbo商品From.SetBounds((gudt項目Data(9).mintPosX + C_Left_A), gudt項目Data(9).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        Cbo商品From.SetBounds((gudt項目Data(C_商品).mintPosX + C_Left_A), gudt項目Data(C_商品).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         Cbo商品From.MaxDropDownItems = 10
 
     End Sub
@@ -602,7 +602,7 @@ Partial Public Class mFrmプリント範囲
     '//========================================================================
     Private Sub cbo商品From_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cbo商品From.DropDownClosed
 
-        Cbo商品From.SetBounds((gudt項目Data(9).mintPosX + C_Left_B), gudt項目Data(9).mintPosY, 20, 20)
+        Cbo商品From.SetBounds((gudt項目Data(C_商品).mintPosX + C_Left_B), gudt項目Data(C_商品).mintPosY, 20, 20)
         Cbo商品From.Refresh()
         Me.txt商品To.Focus()
 
@@ -616,7 +616,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo商品To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo商品To.DropDown
         Call subgdtbSyohn_Nm_Get条件()
         Call subGdtbSyohn_To_cbo商品()
-        cbo商品To.SetBounds((gudt項目Data(9).mintPosX + C_Left_D), gudt項目Data(9).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo商品To.SetBounds((gudt項目Data(C_商品).mintPosX + C_Left_D), gudt項目Data(C_商品).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo商品To.MaxDropDownItems = 10
     End Sub
     '//========================================================================
@@ -627,7 +627,7 @@ Partial Public Class mFrmプリント範囲
     '//========================================================================
     Private Sub cbo商品To_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo商品To.DropDownClosed
 
-        cbo商品To.SetBounds((gudt項目Data(9).mintPosX + C_Left_E), gudt項目Data(9).mintPosY, 20, 20)
+        cbo商品To.SetBounds((gudt項目Data(C_商品).mintPosX + C_Left_E), gudt項目Data(C_商品).mintPosY, 20, 20)
         cbo商品To.Refresh()
         Me.txt商品To.Focus()
 
@@ -656,7 +656,7 @@ Partial Public Class mFrmプリント範囲
                 "################0")
             Me.lbl商品NmFrom.Text = CStr(drwPrnt("NM"))
 
-            If gudt項目Data(9).mintCopyFlag = 1 Then      '.mintCopyFlagが1のとき
+            If gudt項目Data(C_商品).mintCopyFlag = 1 Then      '.mintCopyFlagが1のとき
                 Me.txt商品To.Text = Me.txt商品From.Text
                 Me.lbl商品NmTo.Text = Me.lbl商品NmFrom.Text
             End If
@@ -704,7 +704,7 @@ Partial Public Class mFrmプリント範囲
                 '---------------------------------------------
                 '   初期値を表示
                 '---------------------------------------------
-                Me.txt委託From.Text = gudt項目Data(13).mlngInitFrom
+                Me.txt委託From.Text = gudt項目Data(C_委託).mlngInitFrom
 
                 '未入力が認められないとき
                 mblnERR_On = True
@@ -714,7 +714,7 @@ Partial Public Class mFrmプリント範囲
             ' flag is 1, with no Enter key needed. A value of 0 is never copied.
             If CInt(Me.txt委託From.Text) = 0 Then
             Else
-                If gudt項目Data(13).mintCopyFlag = 1 Then      '.mintCopyFlagが1のとき
+                If gudt項目Data(C_委託).mintCopyFlag = 1 Then      '.mintCopyFlagが1のとき
                     Me.txt委託To.Text = Me.txt委託From.Text
                 End If
             End If
@@ -746,7 +746,7 @@ Partial Public Class mFrmプリント範囲
                 '---------------------------------------------
                 '   初期値
                 '---------------------------------------------
-                Me.txt委託To.Text = gudt項目Data(13).mlngInitTo
+                Me.txt委託To.Text = gudt項目Data(C_委託).mlngInitTo
 
                 '未入力が認められないとき
                 mblnERR_On = True
@@ -841,7 +841,7 @@ Partial Public Class mFrmプリント範囲
     '//========================================================================
     Private Sub txt年月日２From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt年月日２From.KeyDown
 
-        If gudt項目Data(21).mintCopyFlag = 1 Then
+        If gudt項目Data(C_年月日２).mintCopyFlag = 1 Then
             If e.KeyCode = System.Windows.Forms.Keys.Enter Then
                 '   複写フラグが１（ON）のとき
                 '   コントロールがTextBox1で,かつ、テキストが空でも「0」でもないとき
@@ -929,7 +929,7 @@ Partial Public Class mFrmプリント範囲
         '//========================================
         '// プリント範囲
         '//========================================
-        With gudt項目Data(21)
+        With gudt項目Data(C_年月日２)
             ' The date labels only set Tag 20 and do not call subタグ処理. The processing itself runs
             ' when a date combo is clicked.
             If .mintToTxtFlag = 1 Then      '.mintToTxtFlagが1のとき
@@ -1020,7 +1020,7 @@ Partial Public Class mFrmプリント範囲
     '//========================================================================
     Private Sub txt年月日３From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt年月日３From.KeyDown
 
-        If gudt項目Data(22).mintCopyFlag = 1 Then
+        If gudt項目Data(C_年月日３).mintCopyFlag = 1 Then
             If e.KeyCode = System.Windows.Forms.Keys.Enter Then
                 '   複写フラグが１（ON）のとき
                 '   コントロールがTextBox1で,かつ、テキストが空でも「0」でもないとき
@@ -1106,7 +1106,7 @@ Partial Public Class mFrmプリント範囲
         '//========================================
         '// プリント範囲
         '//========================================
-        With gudt項目Data(22)
+        With gudt項目Data(C_年月日３)
             ' Both date ranges use the same Tag value of 20.
             If .mintToTxtFlag = 1 Then      '.mintToTxtFlagが1のとき
             Else                                          '.mintToTxtFlagが1でない

@@ -7,7 +7,7 @@ Partial Public Class mFrmプリント範囲
 
 		'選択の複写(同日from-toコピー)
 
-		If gudt項目Data(20).mintCopyFlag = 1 Then   ' 複写の指定がある
+		If gudt項目Data(C_年月日).mintCopyFlag = 1 Then   ' 複写の指定がある
 			If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
 				If Me.txt年月日From.Text <> vbNullString Then
 					' An all-zero date does not arm the copy.
@@ -77,7 +77,7 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 
 	Private Sub lbl年月日_MouseClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lbl年月日.MouseClick
-		If gudt項目Data(20).mintToTxtFlag = 1 Then
+		If gudt項目Data(C_年月日).mintToTxtFlag = 1 Then
 		Else
 			Me.ActiveControl.Tag = 20
 		End If
@@ -104,9 +104,9 @@ Partial Public Class mFrmプリント範囲
 		ReDim drTbl(0)
 		Dim drSCD As System.Data.DataRow = Nothing
 		fncTenpo1_Nm_Get = ""
-		If gudt項目Data(27).mintFlag > 0 Then
+		If gudt項目Data(C_店舗１).mintFlag > 0 Then
 			drTbl(0) = intCd
-			Select Case gudt項目Data(27).mintHome
+			Select Case gudt項目Data(C_店舗１).mintHome
 				Case Is = 3
 					drSCD = gdtbTenpo.Rows.Find(drTbl)
 
@@ -137,7 +137,7 @@ Partial Public Class mFrmプリント範囲
 			If Me.txt店舗１From.Text = vbNullString Then
 				' An empty From takes the item's initial value. Unlike the To box, focus is not
 				' moved back here.
-				Me.txt店舗１From.Text = gudt項目Data(27).mlngInitFrom
+				Me.txt店舗１From.Text = gudt項目Data(C_店舗１).mlngInitFrom
 				Me.lbl店舗１NmFrom.Text = fncTenpo1_Nm_Get(Me.txt店舗１From.Text)
 				mblnERR_On = True
 			Else
@@ -173,7 +173,7 @@ Partial Public Class mFrmプリント範囲
 			'入力エラーチェックを中断する場合
 			With Me.txt店舗１To
 				If .Text = vbNullString Then
-					.Text = gudt項目Data(27).mlngInitTo
+					.Text = gudt項目Data(C_店舗１).mlngInitTo
 					Me.lbl店舗１NmTo.Text = fncTenpo1_Nm_Get(Me.txt店舗１To.Text)
 					.Focus()
 					mblnERR_On = True
@@ -211,7 +211,7 @@ Partial Public Class mFrmプリント範囲
 
 		'選択の複写(同日from-toコピー)
 
-		If gudt項目Data(27).mintCopyFlag = 1 Then   ' 複写の指定がある
+		If gudt項目Data(C_店舗１).mintCopyFlag = 1 Then   ' 複写の指定がある
 			If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
 				If Me.txt店舗１From.Text <> vbNullString Then
 					' A code of "0" does not arm the copy.
@@ -226,10 +226,10 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 
 	Private Sub lbl店舗１_MouseClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lbl店舗１.MouseClick
-		If gudt項目Data(27).mintFlag = 10 Or gudt項目Data(27).mintFlag = 11 Then
+		If gudt項目Data(C_店舗１).mintFlag = 10 Or gudt項目Data(C_店舗１).mintFlag = 11 Then
 			Sub店舗１自由選択()
 		Else
-			If gudt項目Data(27).mintToTxtFlag = 0 Then
+			If gudt項目Data(C_店舗１).mintToTxtFlag = 0 Then
 				Me.ActiveControl.Tag = 53
 				subタグ処理()
 			End If
@@ -241,25 +241,25 @@ Partial Public Class mFrmプリント範囲
 
 		' While the list is open, the combo is widened to 202 at its list position. With mintPosX
 		' 100 it sits at 252.
-		cbo店舗１from.SetBounds(gudt項目Data(27).mintPosX + C_Left_A, gudt項目Data(27).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+		cbo店舗１from.SetBounds(gudt項目Data(C_店舗１).mintPosX + C_Left_A, gudt項目Data(C_店舗１).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cbo店舗１from.MaxDropDownItems = 10
 	End Sub
 
 	Private Sub cbo店舗１From_DropDownClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo店舗１from.DropDownClosed
 		' On close it shrinks back to a 20x20 button. With mintPosX 100 that is at 435.
-		cbo店舗１from.SetBounds(gudt項目Data(27).mintPosX + C_Left_B, gudt項目Data(27).mintPosY, 20, 20)
+		cbo店舗１from.SetBounds(gudt項目Data(C_店舗１).mintPosX + C_Left_B, gudt項目Data(C_店舗１).mintPosY, 20, 20)
 		cbo店舗１from.Refresh()
 		Me.txt店舗１To.Focus()
 	End Sub
 
 	Private Sub cbo店舗１To_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo店舗１To.DropDown
-		cbo店舗１To.SetBounds(gudt項目Data(27).mintPosX + C_Left_D, gudt項目Data(27).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+		cbo店舗１To.SetBounds(gudt項目Data(C_店舗１).mintPosX + C_Left_D, gudt項目Data(C_店舗１).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cbo店舗１To.MaxDropDownItems = 10
 	End Sub
 
 	Private Sub cbo店舗１To_DropDownClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo店舗１To.DropDownClosed
 
-		cbo店舗１To.SetBounds(gudt項目Data(27).mintPosX + C_Left_E, gudt項目Data(27).mintPosY, 20, 20)
+		cbo店舗１To.SetBounds(gudt項目Data(C_店舗１).mintPosX + C_Left_E, gudt項目Data(C_店舗１).mintPosY, 20, 20)
 		cbo店舗１To.Refresh()
 
 		Me.txt店舗１To.Focus()
@@ -270,7 +270,7 @@ Partial Public Class mFrmプリント範囲
 
 	Private Sub cbo店舗１From_SelectionChangeCommitted(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo店舗１from.SelectionChangeCommitted
 		Dim DR As System.Data.DataRow = Nothing
-		Select Case gudt項目Data(27).mintHome
+		Select Case gudt項目Data(C_店舗１).mintHome
 
 			Case Is = 3
 				' SelectedIndex is used as the row index, so the combo items must be in the
@@ -286,7 +286,7 @@ Partial Public Class mFrmプリント範囲
 		txt店舗１From.Text = Format(CInt(DR.Item("CD")), "####0")
 		lbl店舗１NmFrom.Text = DR.Item("NM")
 		' With the copy flag set, choosing a From store fills To at once.
-		If gudt項目Data(27).mintCopyFlag = 1 Then
+		If gudt項目Data(C_店舗１).mintCopyFlag = 1 Then
 			txt店舗１To.Text = txt店舗１From.Text
 			lbl店舗１NmTo.Text = lbl店舗１NmFrom.Text
 		End If
@@ -294,7 +294,7 @@ Partial Public Class mFrmプリント範囲
 
 	Private Sub cbo店舗１To_SelectionChangeCommitted(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo店舗１To.SelectionChangeCommitted
 		Dim DR As System.Data.DataRow = Nothing
-		Select Case gudt項目Data(27).mintHome
+		Select Case gudt項目Data(C_店舗１).mintHome
 			Case Is = 3
 				DR = gdtbTenpo.Rows.Item(cbo店舗１To.SelectedIndex)
 
@@ -312,18 +312,18 @@ Partial Public Class mFrmプリント範囲
 
 	Public Sub Sub得意先自由選択()
 		' The picker opens only for flag 10 or 11.
-		If gudt項目Data(10).mintFlag = 10 Or gudt項目Data(10).mintFlag = 11 Then
+		If gudt項目Data(C_得意先).mintFlag = 10 Or gudt項目Data(C_得意先).mintFlag = 11 Then
 			Dim intCount As Integer
 			Dim mWNam As String
 			Dim mWCode As String
 			With gFrm顧客選択
 				.gobjcommDB = gobjCommDB
-				.mint顧客選択 = gudt項目Data(10).mintFlag '1/19 追加
+				.mint顧客選択 = gudt項目Data(C_得意先).mintFlag '1/19 追加
 
 				'表示している顧客名の読み込み
 				.mstr名称 = Replace(Replace(Me.lbl得意先.Text, "*", ""), ":", "")
-				.mlngKMF_S = gudt項目Data(10).mlngInitFrom
-				.mlngKMF_E = gudt項目Data(10).mlngInitTo
+				.mlngKMF_S = gudt項目Data(C_得意先).mlngInitFrom
+				.mlngKMF_E = gudt項目Data(C_得意先).mlngInitTo
 
 				.gobjcommDB.mbln起動終了No_Log = True
 				.ShowDialog()
@@ -355,19 +355,19 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 
 	Public Sub Sub担当者自由選択()
-		If gudt項目Data(11).mintFlag = 10 Or gudt項目Data(11).mintFlag = 11 Then
+		If gudt項目Data(C_担当者).mintFlag = 10 Or gudt項目Data(C_担当者).mintFlag = 11 Then
 
 			Dim intCount As Integer
 			Dim mWNam As String
 			Dim mWCode As String
 			With gFrm担当選択
 				.gobjcommDB = gobjCommDB
-				.mint担当選択 = gudt項目Data(11).mintFlag '1/19 追加
+				.mint担当選択 = gudt項目Data(C_担当者).mintFlag '1/19 追加
 
 				'表示している担当者名の読み込み
 				.mstr名称 = Replace(Replace(Me.lbl担当者.Text, "*", ""), ":", "")
-				.mlngTanto_S = gudt項目Data(11).mlngInitFrom
-				.mlngTanto_E = gudt項目Data(11).mlngInitTo
+				.mlngTanto_S = gudt項目Data(C_担当者).mlngInitFrom
+				.mlngTanto_E = gudt項目Data(C_担当者).mlngInitTo
 
 				.gobjcommDB.mbln起動終了No_Log = True
 				.ShowDialog()
@@ -408,56 +408,56 @@ Partial Public Class mFrmプリント範囲
 		Dim intSub As Integer = 0
 
 		Select Case mintTag
-			Case 1, 2
-				intSub = 1
-			Case 3, 4
-				intSub = 2
-			Case 5, 6
-				intSub = 3
-			Case 7, 8
-				intSub = 4
-			Case 9, 10
-				intSub = 5
-			Case 11, 12
-				intSub = 6
-			Case 13, 14
-				intSub = 7
-			Case 15, 16
-				intSub = 8
-			Case 17, 18
-				intSub = 9
-			Case 19, 20
-				intSub = 10
-			Case 21, 22
-				intSub = 11
-			Case 23, 24
-				intSub = 12
-			Case 29, 30
-				intSub = 15
-			Case 31, 32
-				intSub = 16
-			Case 33, 34
-				intSub = 17
-			Case 35, 36
-				intSub = 18
-			Case 37, 38
-				intSub = 19
-			Case 39, 40
-				intSub = 20
-			Case 41, 42
-				intSub = 21
-			Case 43, 44
-				intSub = 22
-			Case 45, 46
-				intSub = 23
-			Case 47, 48
-				intSub = 24
-			Case 53, 54
-				intSub = 27
-			Case 55, 56
-				intSub = 28
-			Case 57, 58
-				intSub = 29
+			Case C_店舗F, C_店舗T
+				intSub = C_店舗
+			Case C_年月F, C_年月T
+				intSub = C_年月
+			Case C_日付F, C_日付T
+				intSub = C_日付
+			Case C_大分F, C_大分T
+				intSub = C_大分
+			Case C_分類F, C_分類T
+				intSub = C_分類
+			Case C_部門F, C_部門T
+				intSub = C_部門
+			Case C_仕入先F, C_仕入先T
+				intSub = C_仕入先
+			Case C_メーカーF, C_メーカーT
+				intSub = C_メーカー
+			Case C_商品F, C_商品T
+				intSub = C_商品
+			Case C_得意先F, C_得意先T
+				intSub = C_得意先
+			Case C_担当者F, C_担当者T
+				intSub = C_担当者
+			Case C_クラスF, C_クラスT
+				intSub = C_クラス
+			Case C_レジF, C_レジT
+				intSub = C_レジ
+			Case C_品番F, C_品番T
+				intSub = C_品番
+			Case C_カラーF, C_カラーT
+				intSub = C_カラー
+			Case C_サイズF, C_サイズT
+				intSub = C_サイズ
+			Case C_季節F, C_季節T
+				intSub = C_季節
+			Case C_年月日F, C_年月日T
+				intSub = C_年月日
+			Case C_年月日２F, C_年月日２T
+				intSub = C_年月日２
+			Case C_年月日３F, C_年月日３T
+				intSub = C_年月日３
+			Case C_年月日４F, C_年月日４T
+				intSub = C_年月日４
+			Case C_年月日５F, C_年月日５T
+				intSub = C_年月日５
+			Case C_店舗１F, C_店舗１T
+				intSub = C_店舗１
+			Case C_テンダーF, C_テンダーT
+				intSub = C_テンダー
+			Case C_メーカーGPF, C_メーカーGPT
+				intSub = C_メーカーGP
 		End Select
 
 		If gudt項目Data(intSub).mintHome > 0 Then

@@ -53,7 +53,7 @@ Partial Public Class mFrmプリント範囲
     End Sub
 
     Private Sub txt年月日４From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt年月日４From.KeyDown
-        If gudt項目Data(23).mintCopyFlag = 1 Then
+        If gudt項目Data(C_年月日４).mintCopyFlag = 1 Then
             If e.KeyCode = Keys.Enter And txt年月日４From.Text <> vbNullString Then
                 If CInt(Replace(txt年月日４From.Text, "/", "")) <> 0 Then
                     ' A zero date such as "0000/00/00" strips to 0 and is never copied to the end
@@ -115,7 +115,7 @@ Partial Public Class mFrmプリント範囲
 
 #Region "年月日４ラベルマウスクリック処理"
     Private Sub lbl年月日４_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl年月日４.MouseClick
-        If gudt項目Data(23).mintToTxtFlag <> 1 Then
+        If gudt項目Data(C_年月日４).mintToTxtFlag <> 1 Then
             ' Tag is set on the control that currently has focus, not on the label.
             Me.ActiveControl.Tag = 20
         End If
@@ -175,7 +175,7 @@ Partial Public Class mFrmプリント範囲
     End Sub
 
     Private Sub txt年月日５From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt年月日５From.KeyDown
-        If gudt項目Data(24).mintCopyFlag = 1 Then
+        If gudt項目Data(C_年月日５).mintCopyFlag = 1 Then
             If e.KeyCode = Keys.Enter And txt年月日５From.Text <> vbNullString Then
                 If CInt(Replace(txt年月日５From.Text, "/", "")) <> 0 Then
                     mblnFromTo = True
@@ -229,7 +229,7 @@ Partial Public Class mFrmプリント範囲
 
 #Region "年月日５ラベルマウスクリック処理"
     Private Sub lbl年月日５_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl年月日５.MouseClick
-        If gudt項目Data(24).mintToTxtFlag <> 1 Then
+        If gudt項目Data(C_年月日５).mintToTxtFlag <> 1 Then
             Me.ActiveControl.Tag = 20
         End If
     End Sub
@@ -264,7 +264,7 @@ Partial Public Class mFrmプリント範囲
         ' 1003, or when the code is not found.
         fncTenpo_Nm_Get = ""
 
-        With gudt項目Data(1)
+        With gudt項目Data(C_店舗)
 
             If .mintFlag > 0 Then 'コンボセット無しはスルー
 
@@ -306,7 +306,7 @@ Partial Public Class mFrmプリント範囲
             If txt店舗From.Text = vbNullString Then
                 ' An empty field takes the configured start code and its name. Unlike the end
                 ' field, focus is not moved back here.
-                txt店舗From.Text = gudt項目Data(1).mlngInitFrom
+                txt店舗From.Text = gudt項目Data(C_店舗).mlngInitFrom
                 lbl店舗NmFrom.Text = fncTenpo_Nm_Get(txt店舗From.Text)
                 mblnERR_On = True
             Else
@@ -343,7 +343,7 @@ Partial Public Class mFrmプリント範囲
         Else
 
             If txt店舗To.Text = vbNullString Then
-                txt店舗To.Text = gudt項目Data(1).mlngInitTo
+                txt店舗To.Text = gudt項目Data(C_店舗).mlngInitTo
                 lbl店舗NmTo.Text = fncTenpo_Nm_Get(txt店舗To.Text)
                 txt店舗To.Focus()
                 mblnERR_On = True
@@ -377,7 +377,7 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub txt店舗From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt店舗From.KeyDown
         'コピーフラグオンなら
-        If gudt項目Data(1).mintCopyFlag = 1 Then
+        If gudt項目Data(C_店舗).mintCopyFlag = 1 Then
 
             If e.KeyCode = Keys.Enter Then
                 If txt店舗From.Text = vbNullString Then Exit Sub
@@ -397,11 +397,11 @@ Partial Public Class mFrmプリント範囲
 
 
             'コンボセット１０、１１の時（自由選択）
-            If gudt項目Data(1).mintFlag = 10 Or gudt項目Data(1).mintFlag = 11 Then
+            If gudt項目Data(C_店舗).mintFlag = 10 Or gudt項目Data(C_店舗).mintFlag = 11 Then
                 ' Combo set 10 or 11 opens the multi-store dialog instead of the tag lookup.
                 Sub店舗自由選択()
             Else
-                If gudt項目Data(1).mintToTxtFlag = 0 Then
+                If gudt項目Data(C_店舗).mintToTxtFlag = 0 Then
 
                     Me.ActiveControl.Tag = 1
                     Call subタグ処理()
@@ -415,14 +415,14 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo店舗From_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo店舗From.DropDown
         ' The combo is widened to C_ComboBoxWidth only while its list is open. It shrinks back to
         ' 20 by 20 on close, leaving only its button beside the text box.
-        cbo店舗From.SetBounds(gudt項目Data(1).mintPosX + C_Left_A, gudt項目Data(1).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo店舗From.SetBounds(gudt項目Data(C_店舗).mintPosX + C_Left_A, gudt項目Data(C_店舗).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo店舗From.MaxDropDownItems = 10
     End Sub
 #End Region
 
 #Region "店舗１コンボリストサイズセット（Fromドロップダウン終了時）"
     Private Sub cbo店舗From_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo店舗From.DropDownClosed
-        cbo店舗From.SetBounds(gudt項目Data(1).mintPosX + C_Left_B, gudt項目Data(1).mintPosY, 20, 20)
+        cbo店舗From.SetBounds(gudt項目Data(C_店舗).mintPosX + C_Left_B, gudt項目Data(C_店舗).mintPosY, 20, 20)
         cbo店舗From.Refresh()
 
         ' After a start selection, focus moves straight on to the end field.
@@ -434,14 +434,14 @@ Partial Public Class mFrmプリント範囲
 #Region "店舗１コンボリストサイズセット（Toドロップダウンオープン時）"
 
     Private Sub cbo店舗To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo店舗To.DropDown
-        cbo店舗To.SetBounds(gudt項目Data(1).mintPosX + C_Left_D, gudt項目Data(1).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo店舗To.SetBounds(gudt項目Data(C_店舗).mintPosX + C_Left_D, gudt項目Data(C_店舗).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo店舗To.MaxDropDownItems = 10
     End Sub
 #End Region
 
 #Region "店舗１コンボリストサイズセット（Toドロップダウン終了時）"
     Private Sub cbo店舗To_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo店舗To.DropDownClosed
-        cbo店舗To.SetBounds(gudt項目Data(1).mintPosX + C_Left_E, gudt項目Data(1).mintPosY, 20, 20)
+        cbo店舗To.SetBounds(gudt項目Data(C_店舗).mintPosX + C_Left_E, gudt項目Data(C_店舗).mintPosY, 20, 20)
         cbo店舗To.Refresh()
 
         txt店舗To.Focus()
@@ -459,7 +459,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo店舗From_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo店舗From.SelectionChangeCommitted
         Dim dr As DataRow = Nothing
 
-        Select Case gudt項目Data(1).mintHome
+        Select Case gudt項目Data(C_店舗).mintHome
             Case 3       '項目設定テーブルの店舗参照先が１～２の時
 
                 ' SelectedIndex is used as a row index, so the combo items must be in the same
@@ -476,7 +476,7 @@ Partial Public Class mFrmプリント範囲
 
         ' With copy flag 1, a combo choice copies to the end field at once, without the Enter key
         ' the text box needs.
-        If gudt項目Data(1).mintCopyFlag = 1 Then
+        If gudt項目Data(C_店舗).mintCopyFlag = 1 Then
             txt店舗To.Text = txt店舗From.Text
             lbl店舗NmTo.Text = lbl店舗NmFrom.Text
         End If
@@ -489,7 +489,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo店舗To_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo店舗To.SelectionChangeCommitted
         Dim dr As DataRow = Nothing
 
-        Select Case gudt項目Data(1).mintHome
+        Select Case gudt項目Data(C_店舗).mintHome
             Case 3       '項目設定テーブルの店舗参照先が１～２の時
 
                 dr = gdtbTenpo.Rows(cbo店舗To.SelectedIndex)
@@ -519,12 +519,12 @@ Partial Public Class mFrmプリント範囲
             '初期化
             .gobjcommDB = gobjCommDB
             '検索対象店舗
-            .mint店舗選択 = gudt項目Data(1).mintFlag
+            .mint店舗選択 = gudt項目Data(C_店舗).mintFlag
             '項目名称
             .mstr名称 = Replace(Replace(lbl店舗.Text, "*", ""), ":", "")
             '前回店舗With
-            .mintTenpo_S = gudt項目Data(1).mlngInitFrom
-            .mintTenpo_E = gudt項目Data(1).mlngInitTo
+            .mintTenpo_S = gudt項目Data(C_店舗).mlngInitFrom
+            .mintTenpo_E = gudt項目Data(C_店舗).mlngInitTo
             .gobjcommDB.mbln起動終了No_Log = True
 
             '店舗コンボセット
@@ -569,12 +569,12 @@ Partial Public Class mFrmプリント範囲
             '初期化
             .gobjcommDB = gobjCommDB
             '検索対象店舗
-            .mint店舗選択 = gudt項目Data(27).mintFlag
+            .mint店舗選択 = gudt項目Data(C_店舗１).mintFlag
             '項目名称
             .mstr名称 = Replace(Replace(lbl店舗１.Text, "*", ""), ":", "")
             '前回店舗With
-            .mintTenpo_S = gudt項目Data(27).mlngInitFrom
-            .mintTenpo_E = gudt項目Data(27).mlngInitTo
+            .mintTenpo_S = gudt項目Data(C_店舗１).mlngInitFrom
+            .mintTenpo_E = gudt項目Data(C_店舗１).mlngInitTo
             .gobjcommDB.mbln起動終了No_Log = True
 
             '店舗コンボセット
@@ -629,7 +629,7 @@ Partial Public Class mFrmプリント範囲
                 End If
             End With
         Else
-            If gudt項目Data(10).mintFlag = 1 Then 'コンボセット無しはスルー
+            If gudt項目Data(C_得意先).mintFlag = 1 Then 'コンボセット無しはスルー
 
                 obj(0) = lngCd
                 dr = gdtbKmf.Rows.Find(obj)
@@ -653,13 +653,13 @@ Partial Public Class mFrmプリント範囲
         Else
 
             If txt得意先From.Text = vbNullString Then
-                txt得意先From.Text = gudt項目Data(10).mlngInitFrom
+                txt得意先From.Text = gudt項目Data(C_得意先).mlngInitFrom
                 lbl得意先NmFrom.Text = fnckmf_Nm_Get(txt得意先From.Text)
                 mblnERR_On = True
             Else
                 ' The configured default value is never passed through label conversion. Any other
                 ' value is, when a label code is set and the edit flag is 0.
-                If txt得意先From.Text <> CStr(gudt項目Data(10).mlngInitFrom) Then
+                If txt得意先From.Text <> CStr(gudt項目Data(C_得意先).mlngInitFrom) Then
                     If intKYAKU_Lable_CD > 0 Then
                         If intKYAKU_EDIT_FLG = 0 Then
                             With gobj顧客JAN
@@ -712,11 +712,11 @@ Partial Public Class mFrmプリント範囲
         Else
 
             If txt得意先To.Text = vbNullString Then
-                txt得意先To.Text = gudt項目Data(10).mlngInitTo
+                txt得意先To.Text = gudt項目Data(C_得意先).mlngInitTo
                 lbl得意先NmTo.Text = fnckmf_Nm_Get(txt得意先To.Text)
                 mblnERR_On = True
             Else
-                If txt得意先To.Text <> CStr(gudt項目Data(10).mlngInitTo) Then
+                If txt得意先To.Text <> CStr(gudt項目Data(C_得意先).mlngInitTo) Then
                     If intKYAKU_Lable_CD > 0 Then
                         If intKYAKU_EDIT_FLG = 0 Then
                             With gobj顧客JAN
@@ -757,7 +757,7 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub txt得意先From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt得意先From.KeyDown
 
-        If gudt項目Data(10).mintCopyFlag = 1 Then
+        If gudt項目Data(C_得意先).mintCopyFlag = 1 Then
             If e.KeyCode = Keys.Enter Then
                 If txt得意先From.Text = vbNullString Then Exit Sub
                 If txt得意先From.Text <> "0" Then
@@ -771,11 +771,11 @@ Partial Public Class mFrmプリント範囲
 #Region "得意先ラベルマウスクリック処理"
     Private Sub lbl得意先_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl得意先.MouseClick
         ' Unlike the store label, this does not depend on gintIni処理店舗.
-        If gudt項目Data(10).mintFlag = 10 Or gudt項目Data(10).mintFlag = 11 Then
+        If gudt項目Data(C_得意先).mintFlag = 10 Or gudt項目Data(C_得意先).mintFlag = 11 Then
 
             Sub得意先自由選択()
         Else
-            If gudt項目Data(10).mintToTxtFlag = 0 Then
+            If gudt項目Data(C_得意先).mintToTxtFlag = 0 Then
 
                 Me.ActiveControl.Tag = 19
                 Call subタグ処理()
@@ -786,14 +786,14 @@ Partial Public Class mFrmプリント範囲
 
 #Region "得意先コンボリストサイズセット（Fromドロップダウンオープン時）"
     Private Sub cbo得意先From_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo得意先From.DropDown
-        cbo得意先From.SetBounds(gudt項目Data(10).mintPosX + C_Left_A, gudt項目Data(10).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo得意先From.SetBounds(gudt項目Data(C_得意先).mintPosX + C_Left_A, gudt項目Data(C_得意先).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo得意先From.MaxDropDownItems = 10
     End Sub
 #End Region
 
 #Region "得意先コンボリストサイズセット（Fromドロップダウン終了時）"
     Private Sub cbo得意先From_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo得意先From.DropDownClosed
-        cbo得意先From.SetBounds(gudt項目Data(10).mintPosX + C_Left_B, gudt項目Data(10).mintPosY, 20, 20)
+        cbo得意先From.SetBounds(gudt項目Data(C_得意先).mintPosX + C_Left_B, gudt項目Data(C_得意先).mintPosY, 20, 20)
         cbo得意先From.Refresh()
 
         txt得意先To.Focus()
@@ -804,14 +804,14 @@ Partial Public Class mFrmプリント範囲
 #Region "得意先コンボリストサイズセット（Toドロップダウンオープン時）"
 
     Private Sub cbo得意先To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo得意先to.DropDown
-        cbo得意先to.SetBounds(gudt項目Data(10).mintPosX + C_Left_D, gudt項目Data(10).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo得意先to.SetBounds(gudt項目Data(C_得意先).mintPosX + C_Left_D, gudt項目Data(C_得意先).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo得意先to.MaxDropDownItems = 10
     End Sub
 #End Region
 
 #Region "得意先コンボリストサイズセット（Toドロップダウン終了時）"
     Private Sub cbo得意先To_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo得意先to.DropDownClosed
-        cbo得意先to.SetBounds(gudt項目Data(10).mintPosX + C_Left_E, gudt項目Data(10).mintPosY, 20, 20)
+        cbo得意先to.SetBounds(gudt項目Data(C_得意先).mintPosX + C_Left_E, gudt項目Data(C_得意先).mintPosY, 20, 20)
         cbo得意先to.Refresh()
 
         txt得意先To.Focus()
@@ -831,7 +831,7 @@ Partial Public Class mFrmプリント範囲
 
         RaiseEvent Frmプリント範囲_TxtIn(19)
 
-        If gudt項目Data(10).mintCopyFlag = 1 Then
+        If gudt項目Data(C_得意先).mintCopyFlag = 1 Then
             txt得意先To.Text = txt得意先From.Text
             lbl得意先NmTo.Text = lbl得意先NmFrom.Text
         End If

@@ -15,7 +15,7 @@ Partial Public Class mFrmプリント範囲
 		fncTanto_Nm_Get = ""
 
 		' Names are looked up only when item 11 has flag 1. Otherwise the result is always empty.
-		If gudt項目Data(11).mintFlag = 1 Then
+		If gudt項目Data(C_担当者).mintFlag = 1 Then
 			'変動項目（担当者)
 			col(0) = intCd
 			' Rows.Find needs a primary key on gdtbTanto. A missing code leaves the name empty.
@@ -43,7 +43,7 @@ Partial Public Class mFrmプリント範囲
 
 			' A blank From gets the default start code, and mblnERR_On is raised.
 			If txt担当者From.Text = Nothing Then
-				txt担当者From.Text = gudt項目Data(11).mlngInitFrom
+				txt担当者From.Text = gudt項目Data(C_担当者).mlngInitFrom
 				lbl担当者NmFrom.Text = fncTanto_Nm_Get(txt担当者From.Text)
 				mblnERR_On = True
 			Else
@@ -80,7 +80,7 @@ Partial Public Class mFrmプリント範囲
 		Else
 
 			If txt担当者To.Text = Nothing Then
-				txt担当者To.Text = gudt項目Data(11).mlngInitTo
+				txt担当者To.Text = gudt項目Data(C_担当者).mlngInitTo
 				lbl担当者NmTo.Text = fncTanto_Nm_Get(txt担当者To.Text)
 				mblnERR_On = True
 			Else
@@ -111,7 +111,7 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 
 	Private Sub txt担当者From_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txt担当者From.KeyDown
-		If gudt項目Data(11).mintCopyFlag = 1 Then
+		If gudt項目Data(C_担当者).mintCopyFlag = 1 Then
 			If eventArgs.KeyCode = System.Windows.Forms.Keys.Enter Then
 				If txt担当者From.Text = Nothing Then
 				ElseIf txt担当者From.Text = "0" Then
@@ -124,10 +124,10 @@ Partial Public Class mFrmプリント範囲
 	End Sub
 
 	Private Sub lbl担当者_MouseClick(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lbl担当者.MouseClick
-        If gudt項目Data(11).mintFlag = 10 Or gudt項目Data(11).mintFlag = 11 Then
+        If gudt項目Data(C_担当者).mintFlag = 10 Or gudt項目Data(C_担当者).mintFlag = 11 Then
             Call Sub担当者自由選択()
         Else
-            If gudt項目Data(11).mintToTxtFlag = 0 Then
+            If gudt項目Data(C_担当者).mintToTxtFlag = 0 Then
                 ' Tag 21 tells the tag handling which item to process.
                 Me.ActiveControl.Tag = 21
                 Call subタグ処理()
@@ -138,24 +138,24 @@ Partial Public Class mFrmプリント範囲
 	Private Sub cbo担当者From_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo担当者From.DropDown
 		' The list opens wider and further left. For From it spans PosX+152 to PosX+354 open and
 		' PosX+335 to PosX+355 closed, so the right edge stays in about the same place.
-		cbo担当者From.SetBounds(gudt項目Data(11).mintPosX + C_Left_A, gudt項目Data(11).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+		cbo担当者From.SetBounds(gudt項目Data(C_担当者).mintPosX + C_Left_A, gudt項目Data(C_担当者).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cbo担当者From.MaxDropDownItems = 10
 	End Sub
 
 	Private Sub cbo担当者From_DropDownClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo担当者From.DropDownClosed
 		' Shrinks back to a 20 by 20 button at its closed position.
-		cbo担当者From.SetBounds(gudt項目Data(11).mintPosX + C_Left_B, gudt項目Data(11).mintPosY, 20, 20)
+		cbo担当者From.SetBounds(gudt項目Data(C_担当者).mintPosX + C_Left_B, gudt項目Data(C_担当者).mintPosY, 20, 20)
 		cbo担当者From.Refresh()
 		txt担当者To.Focus()
 	End Sub
 
 	Private Sub cbo担当者To_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo担当者To.DropDown
-		cbo担当者To.SetBounds(gudt項目Data(11).mintPosX + C_Left_D, gudt項目Data(11).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+		cbo担当者To.SetBounds(gudt項目Data(C_担当者).mintPosX + C_Left_D, gudt項目Data(C_担当者).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
 		cbo担当者To.MaxDropDownItems = 10
 	End Sub
 
 	Private Sub cbo担当者To_DropDownClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbo担当者To.DropDownClosed
-		cbo担当者To.SetBounds(gudt項目Data(11).mintPosX + C_Left_E, gudt項目Data(11).mintPosY, 20, 20)
+		cbo担当者To.SetBounds(gudt項目Data(C_担当者).mintPosX + C_Left_E, gudt項目Data(C_担当者).mintPosY, 20, 20)
 		cbo担当者To.Refresh()
 		txt担当者To.Focus()
 		Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
@@ -169,7 +169,7 @@ Partial Public Class mFrmプリント範囲
 		txt担当者From.Text = Format(CLng(row.Item("CD")), "############0")
 		lbl担当者NmFrom.Text = CType(row.Item("NM"), String)
 
-		If gudt項目Data(11).mintCopyFlag = 1 Then
+		If gudt項目Data(C_担当者).mintCopyFlag = 1 Then
 			txt担当者To.Text = txt担当者From.Text
 			lbl担当者NmTo.Text = lbl担当者NmFrom.Text
 		End If

@@ -26,7 +26,7 @@ Partial Public Class mFrmプリント範囲
         End If
 
         Select Case inttag
-            Case 3
+            Case C_年月F
 
                 'ヌル扱い
                 If txt年月From.Text = Nothing Then
@@ -54,7 +54,7 @@ Partial Public Class mFrmプリント範囲
                     blnChk = False
                 End If
 
-            Case 4
+            Case C_年月T
 
                 'ヌル扱い
                 If txt年月To.Text = Nothing Then
@@ -77,7 +77,7 @@ Partial Public Class mFrmプリント範囲
                     blnChk = False
                 End If
 
-            Case 5
+            Case C_日付F
 
                 If txt日付From.Text = Nothing Then
                     txt日付From.Text = "0"
@@ -101,7 +101,7 @@ Partial Public Class mFrmプリント範囲
                     blnChk = False
                 End If
 
-            Case 6
+            Case C_日付T
 
                 'ヌル扱い
                 If txt日付To.Text = Nothing Then
@@ -125,7 +125,7 @@ Partial Public Class mFrmプリント範囲
                     blnChk = False
                 End If
 
-            Case 39
+            Case C_年月日F
 
                 'ヌル扱い
                 If txt年月日From.Text = Nothing Then
@@ -148,7 +148,7 @@ Partial Public Class mFrmプリント範囲
                     blnChk = False
                 End If
 
-            Case 40
+            Case C_年月日T
 
                 'ヌル扱い
                 If txt年月日To.Text = Nothing Then
@@ -171,7 +171,7 @@ Partial Public Class mFrmプリント範囲
                     blnChk = False
                 End If
 
-            Case 41
+            Case C_年月日２F
 
                 'ヌル扱い
                 If txt年月日２From.Text = Nothing Then
@@ -194,7 +194,7 @@ Partial Public Class mFrmプリント範囲
                     blnChk = False
                 End If
 
-            Case 42
+            Case C_年月日２T
 
                 'ヌル扱い
                 If txt年月日２To.Text = Nothing Then
@@ -217,7 +217,7 @@ Partial Public Class mFrmプリント範囲
                     blnChk = False
                 End If
 
-            Case 43
+            Case C_年月日３F
 
                 'ヌル扱い
                 If txt年月日３From.Text = Nothing Then
@@ -240,7 +240,7 @@ Partial Public Class mFrmプリント範囲
                     blnChk = False
                 End If
 
-            Case 44
+            Case C_年月日３T
 
                 'ヌル扱い
                 If txt年月日３To.Text = Nothing Then
@@ -264,7 +264,7 @@ Partial Public Class mFrmプリント範囲
                 End If
 
 
-            Case 45
+            Case C_年月日４F
 
                 'ヌル扱い
                 If txt年月日４From.Text = Nothing Then
@@ -287,7 +287,7 @@ Partial Public Class mFrmプリント範囲
                     blnChk = False
                 End If
 
-            Case 46
+            Case C_年月日４T
 
                 'ヌル扱い
                 If txt年月日４To.Text = Nothing Then
@@ -311,7 +311,7 @@ Partial Public Class mFrmプリント範囲
                 End If
 
 
-            Case 47
+            Case C_年月日５F
 
                 'ヌル扱い
                 If txt年月日５From.Text = Nothing Then
@@ -334,7 +334,7 @@ Partial Public Class mFrmプリント範囲
                     blnChk = False
                 End If
 
-            Case 48
+            Case C_年月日５T
 
                 'ヌル扱い
                 If txt年月日５To.Text = Nothing Then
@@ -367,46 +367,46 @@ Partial Public Class mFrmプリント範囲
 
             Select Case inttag
 
-                Case 3
+                Case C_年月F
                     txt年月From.Focus()
                     txt年月From.SelectAll()
-                Case 4
+                Case C_年月T
                     txt年月To.Focus()
                     txt年月To.SelectAll()
-                Case 5
+                Case C_日付F
                     txt日付From.Focus()
                     txt日付From.SelectAll()
-                Case 6
+                Case C_日付T
                     txt日付To.Focus()
                     txt日付To.SelectAll()
-                Case 39
+                Case C_年月日F
                     txt年月日From.Focus()
                     txt年月日From.SelectAll()
-                Case 40
+                Case C_年月日T
                     txt年月日To.Focus()
                     txt年月日To.SelectAll()
-                Case 41
+                Case C_年月日２F
                     txt年月日２From.Focus()
                     txt年月日２From.SelectAll()
-                Case 42
+                Case C_年月日２T
                     txt年月日２To.Focus()
                     txt年月日２To.SelectAll()
-                Case 43
+                Case C_年月日３F
                     txt年月日３From.Focus()
                     txt年月日３From.SelectAll()
-                Case 44
+                Case C_年月日３T
                     txt年月日３To.Focus()
                     txt年月日３To.SelectAll()
-                Case 45
+                Case C_年月日４F
                     txt年月日４From.Focus()
                     txt年月日４From.SelectAll()
-                Case 46
+                Case C_年月日４T
                     txt年月日４To.Focus()
                     txt年月日４To.SelectAll()
-                Case 47
+                Case C_年月日５F
                     txt年月日５From.Focus()
                     txt年月日５From.SelectAll()
-                Case 48
+                Case C_年月日５T
                     txt年月日５To.Focus()
                     txt年月日５To.SelectAll()
 
@@ -427,7 +427,7 @@ Partial Public Class mFrmプリント範囲
 
         ' The name is looked up only when flag 1 is set for item 17; otherwise, and when no row
         ' matches, an empty string is returned.
-        If gudt項目Data(17).mintFlag = 1 Then
+        If gudt項目Data(C_カラー).mintFlag = 1 Then
             vntColorKey(0) = intCd
             ' DataRowCollection.Find searches on the table's primary key, so gdtbColor must have
             ' one set on the code column.
@@ -467,7 +467,7 @@ fncColor_Nm_Get_Exit:
             If txtカラーFrom.Text = Nothing Then
                 ' An empty code takes the item 17 initial value, and the error flag is set so the
                 ' field counts as still needing input.
-                txtカラーFrom.Text = gudt項目Data(17).mlngInitFrom
+                txtカラーFrom.Text = gudt項目Data(C_カラー).mlngInitFrom
                 lblカラーNmFrom.Text = fncColor_Nm_Get(CInt(txtカラーFrom.Text))
                 mblnERR_On = True   '2013/02/18 Add
             Else
@@ -513,7 +513,7 @@ fncColor_Nm_Get_Exit:
 
             '初期設定と検索値がない場合の処理
             If txtカラーTo.Text = Nothing Then
-                txtカラーTo.Text = gudt項目Data(17).mlngInitTo
+                txtカラーTo.Text = gudt項目Data(C_カラー).mlngInitTo
                 lblカラーNmTo.Text = fncColor_Nm_Get(CInt(txtカラーTo.Text))
                 mblnERR_On = True   '2013/02/18 Add
             Else
@@ -565,7 +565,7 @@ fncColor_Nm_Get_Exit:
     Private Sub txtカラーFrom_KeyDown( _
         ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtカラーFrom.KeyDown
 
-        If gudt項目Data(17).mintCopyFlag = 1 Then
+        If gudt項目Data(C_カラー).mintCopyFlag = 1 Then
             If e.KeyCode = System.Windows.Forms.Keys.Enter Then
                 If txtカラーFrom.Text = Nothing Then
                     '何もしない
@@ -584,7 +584,7 @@ fncColor_Nm_Get_Exit:
     Private Sub lblカラー_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblカラー.MouseClick
 
         ' Does nothing when mintToTxtFlag of item 17 is 1.
-        If gudt項目Data(17).mintToTxtFlag <> 1 Then
+        If gudt項目Data(C_カラー).mintToTxtFlag <> 1 Then
 
             ' Sets the Tag of whichever control has focus, not the label, before subタグ処理 runs.
             Me.ActiveControl.Tag = 33
@@ -599,7 +599,7 @@ fncColor_Nm_Get_Exit:
 
         ' While open, the list is widened to 202 and moved left so its right edge stays near the
         ' closed button. From opens at X+152, 152+202 = X+354; it closes at X+335, 335+20 = X+355.
-        cboカラーFrom.SetBounds(gudt項目Data(17).mintPosX + C_Left_A, gudt項目Data(17).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cboカラーFrom.SetBounds(gudt項目Data(C_カラー).mintPosX + C_Left_A, gudt項目Data(C_カラー).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cboカラーFrom.MaxDropDownItems = 10
 
     End Sub
@@ -607,7 +607,7 @@ fncColor_Nm_Get_Exit:
     Private Sub cboカラーFrom_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboカラーFrom.DropDownClosed
 
         ' Shrinks back to a 20 by 20 button so only the arrow shows next to the text box.
-        cboカラーFrom.SetBounds(gudt項目Data(17).mintPosX + C_Left_B, gudt項目Data(17).mintPosY, 20, 20)
+        cboカラーFrom.SetBounds(gudt項目Data(C_カラー).mintPosX + C_Left_B, gudt項目Data(C_カラー).mintPosY, 20, 20)
         ' Focus goes to the To text box, not back to From.
         cboカラーFrom.Refresh()
 
@@ -620,14 +620,14 @@ fncColor_Nm_Get_Exit:
 
         ' Same layout for the To list: it opens at X+387, 387+202 = X+589; it closes at X+570,
         ' 570+20 = X+590.
-        cboカラーto.SetBounds(gudt項目Data(17).mintPosX + C_Left_D, gudt項目Data(17).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cboカラーto.SetBounds(gudt項目Data(C_カラー).mintPosX + C_Left_D, gudt項目Data(C_カラー).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cboカラーto.MaxDropDownItems = 10
 
     End Sub
 
     Private Sub cboカラーTo_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboカラーto.DropDownClosed
 
-        cboカラーto.SetBounds(gudt項目Data(17).mintPosX + C_Left_E, gudt項目Data(17).mintPosY, 20, 20)
+        cboカラーto.SetBounds(gudt項目Data(C_カラー).mintPosX + C_Left_E, gudt項目Data(C_カラー).mintPosY, 20, 20)
         ' After focus is set on To, SelectNextControl moves off it again so To's LostFocus runs
         ' its checks on the value just picked.
         cboカラーto.Refresh()
@@ -651,7 +651,7 @@ fncColor_Nm_Get_Exit:
         lblカラーNmFrom.Text = CStr(drwColor.Item("NM"))
 
         'ワンタッチコピー
-        If gudt項目Data(17).mintCopyFlag = 1 Then
+        If gudt項目Data(C_カラー).mintCopyFlag = 1 Then
             ' With copy on, a pick in From fills To at once, with no Enter needed. A pick in To
             ' never copies back.
             txtカラーTo.Text = txtカラーFrom.Text
@@ -681,13 +681,13 @@ fncColor_Nm_Get_Exit:
 
             If txtカラー名称From.Text = Nothing Then
                 ' An empty name takes the initial text of item 25.
-                txtカラー名称From.Text = gudt項目Data(25).mstrInitFrom
+                txtカラー名称From.Text = gudt項目Data(C_カラー名称).mstrInitFrom
                 mblnERR_On = True   '2013/02/18 Add
             End If
 
             'ワンタッチコピー
             If txtカラー名称From.Text = "" Then
-            ElseIf gudt項目Data(25).mintCopyFlag = 1 Then
+            ElseIf gudt項目Data(C_カラー名称).mintCopyFlag = 1 Then
                 ' Copies the name only when it is not empty and item 25 allows copying; mblnFromTo
                 ' is not needed here.
                 txtカラー名称To.Text = txtカラー名称From.Text

@@ -13,7 +13,7 @@ Partial Public Class mFrmプリント範囲
             ' Store item is entry 1 of gudt項目Data. Only flags 10 and 11 (free or continuous
             ' selection) swap the From/To controls for one wide name label; other flags leave the
             ' layout as is.
-            intIndex = 1
+            intIndex = C_店舗
             '自由選択、連続選択
             If .ElementAt(intIndex).mintFlag = 10 Or .ElementAt(intIndex).mintFlag = 11 Then
                 txt店舗From.Visible = False
@@ -41,7 +41,7 @@ Partial Public Class mFrmプリント範囲
         Dim intIndex As Integer
 
         With gudt項目Data
-            intIndex = 27
+            intIndex = C_店舗１
             '自由選択、連続選択
             If .ElementAt(intIndex).mintFlag = 10 Or .ElementAt(intIndex).mintFlag = 11 Then
                 txt店舗１From.Visible = False
@@ -73,7 +73,7 @@ Partial Public Class mFrmプリント範囲
         With gudt項目Data
             ' Department is entry 6; here the From/To controls are hidden and the free text box is
             ' shown with no flag check.
-            intIndex = 6
+            intIndex = C_部門
             txt部門From.Visible = False
             cbo部門From.Visible = False
             lbl部門NmFrom.Visible = False
@@ -97,7 +97,7 @@ Partial Public Class mFrmプリント範囲
         Dim intIndex As Integer
 
         With gudt項目Data
-            intIndex = 7
+            intIndex = C_仕入先
             txt仕入先From.Visible = False
             cbo仕入先from.Visible = False
             lbl仕入先NmFrom.Visible = False
@@ -121,7 +121,7 @@ Partial Public Class mFrmプリント範囲
         Dim intIndex As Integer
 
         With gudt項目Data
-            intIndex = 8
+            intIndex = C_メーカー
             txtメーカーFrom.Visible = False
             cboメーカーFrom.Visible = False
             lblメーカーNmFrom.Visible = False
@@ -146,7 +146,7 @@ Partial Public Class mFrmプリント範囲
         Dim intIndex As Integer
 
         With gudt項目Data
-            intIndex = 19
+            intIndex = C_季節
             txt季節From.Visible = False
             cbo季節From.Visible = False
             lbl季節NmFrom.Visible = False
@@ -172,7 +172,7 @@ Partial Public Class mFrmプリント範囲
         Dim intIndex As Integer
 
         With gudt項目Data
-            intIndex = 10
+            intIndex = C_得意先
             txt得意先From.Visible = False
             cbo得意先From.Visible = False
             lbl得意先NmFrom.Visible = False
@@ -196,7 +196,7 @@ Partial Public Class mFrmプリント範囲
         Dim intIndex As Integer
 
         With gudt項目Data
-            intIndex = 11
+            intIndex = C_担当者
             txt担当者From.Visible = False
             cbo担当者From.Visible = False
             lbl担当者NmFrom.Visible = False
@@ -220,7 +220,7 @@ Partial Public Class mFrmプリント範囲
         Dim intIndex As Integer
 
         With gudt項目Data
-            intIndex = 16
+            intIndex = C_品番
             txt品番From.Visible = False
             cbo品番From.Visible = False
             lbl品番NmFrom.Visible = False
@@ -244,7 +244,7 @@ Partial Public Class mFrmプリント範囲
         Dim intIndex As Integer
 
         With gudt項目Data
-            intIndex = 15
+            intIndex = C_レジ
             txtレジFrom.Visible = False
             cboレジFrom.Visible = False
             lblレジNmFrom.Visible = False
@@ -268,7 +268,7 @@ Partial Public Class mFrmプリント範囲
         Dim intIndex As Integer
 
         With gudt項目Data
-            intIndex = 9
+            intIndex = C_商品
             txt商品From.Visible = False
             Cbo商品From.Visible = False
             lbl商品NmFrom.Visible = False
@@ -292,7 +292,7 @@ Partial Public Class mFrmプリント範囲
         Dim intIndex As Integer
 
         With gudt項目Data
-            intIndex = 28
+            intIndex = C_テンダー
             txtテンダーFrom.Visible = False
             cboテンダーFrom.Visible = False
             lblテンダーNmFrom.Visible = False
@@ -325,7 +325,7 @@ Partial Public Class mFrmプリント範囲
 
         fncBumon_Nm_Get = ""
         ' Returns "" without a lookup when the department item is switched off (flag 0 or below).
-        If gudt項目Data(6).mintFlag <= 0 Then Exit Function
+        If gudt項目Data(C_部門).mintFlag <= 0 Then Exit Function
 
         'インデックスに探しているマスタKEY値を設定
         robjIDX(0) = intCd
@@ -361,7 +361,7 @@ Partial Public Class mFrmプリント範囲
             ' An empty box is filled with the item's initial start code, and mblnERR_On is raised
             ' for the transfer step.
             If Me.txt部門From.Text = Nothing Then
-                Me.txt部門From.Text = CStr(gudt項目Data(6).mlngInitFrom) '初期値設定
+                Me.txt部門From.Text = CStr(gudt項目Data(C_部門).mlngInitFrom) '初期値設定
                 Me.lbl部門NmFrom.Text = fncBumon_Nm_Get(CInt(Me.txt部門From.Text))
                 mblnERR_On = True  '転送処理　再処理用
             Else
@@ -399,7 +399,7 @@ Partial Public Class mFrmプリント範囲
         If Not ((mblnChk_Cancel = True) Or txt部門To.NnsErrValue = True) Then
 
             If Me.txt部門To.Text = Nothing Then
-                Me.txt部門To.Text = CStr(gudt項目Data(6).mlngInitTo) '初期値設定
+                Me.txt部門To.Text = CStr(gudt項目Data(C_部門).mlngInitTo) '初期値設定
                 Me.lbl部門NmTo.Text = fncBumon_Nm_Get(CInt(Me.txt部門To.Text))
                 mblnERR_On = True  '転送処理　再処理用
             Else
@@ -437,7 +437,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub txt部門From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt部門From.KeyDown
         ' The copy is only armed when copy flag 1 is set and the From box holds a value other than
         ' empty or "0", so a zero start never overwrites the end code.
-        If gudt項目Data(6).mintCopyFlag = 1 Then
+        If gudt項目Data(C_部門).mintCopyFlag = 1 Then
             If (e.KeyCode = System.Windows.Forms.Keys.Enter) Or (e.KeyCode = System.Windows.Forms.Keys.Home) Then
                 If Me.txt部門From.Text = Nothing Then Exit Sub
                 If Me.txt部門From.Text = "0" Then Exit Sub
@@ -450,9 +450,9 @@ Partial Public Class mFrmプリント範囲
 
         ' Flags 10 and 11 open the free-selection dialog. Otherwise, when the item has no To text
         ' box, tag 11 is put on the focused control (not the label) before subタグ処理 runs.
-        If gudt項目Data(6).mintFlag = 10 Or gudt項目Data(6).mintFlag = 11 Then
+        If gudt項目Data(C_部門).mintFlag = 10 Or gudt項目Data(C_部門).mintFlag = 11 Then
             Sub部門自由選択()
-        ElseIf gudt項目Data(6).mintToTxtFlag = 0 Then
+        ElseIf gudt項目Data(C_部門).mintToTxtFlag = 0 Then
             '項目名クリック時、指定コンボボックスのドロップダウンリストオープン
             Me.ActiveControl.Tag = 11
             subタグ処理()
@@ -464,14 +464,14 @@ Partial Public Class mFrmプリント範囲
 
         ' While the list is open, the combo is widened to C_ComboBoxWidth at offset C_Left_A. On
         ' close it shrinks back to a 20x20 button at C_Left_B.
-        cbo部門From.SetBounds(gudt項目Data(6).mintPosX + C_Left_A, gudt項目Data(6).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo部門From.SetBounds(gudt項目Data(C_部門).mintPosX + C_Left_A, gudt項目Data(C_部門).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo部門From.MaxDropDownItems = 10   'ドロップダウンリスト行数セット
 
     End Sub
 
     Private Sub cbo部門From_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo部門From.DropDownClosed
 
-        cbo部門From.SetBounds(gudt項目Data(6).mintPosX + C_Left_B, gudt項目Data(6).mintPosY, 20, 20)
+        cbo部門From.SetBounds(gudt項目Data(C_部門).mintPosX + C_Left_B, gudt項目Data(C_部門).mintPosY, 20, 20)
         cbo部門From.Refresh()
 
         ' After a start pick, focus goes to the end code box.
@@ -482,7 +482,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo部門To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo部門To.DropDown
 
         ' The To combo uses offsets C_Left_D and C_Left_E, keeping it clear of the From controls.
-        cbo部門To.SetBounds(gudt項目Data(6).mintPosX + C_Left_D, gudt項目Data(6).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo部門To.SetBounds(gudt項目Data(C_部門).mintPosX + C_Left_D, gudt項目Data(C_部門).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo部門To.MaxDropDownItems = 10
 
 
@@ -490,7 +490,7 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cbo部門To_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo部門To.DropDownClosed
 
-        cbo部門To.SetBounds(gudt項目Data(6).mintPosX + C_Left_E, gudt項目Data(6).mintPosY, 20, 20)
+        cbo部門To.SetBounds(gudt項目Data(C_部門).mintPosX + C_Left_E, gudt項目Data(C_部門).mintPosY, 20, 20)
         cbo部門To.Refresh()
 
         ' Focus goes to the To box first, so SelectNextControl moves on from it and not from the
@@ -513,7 +513,7 @@ Partial Public Class mFrmプリント範囲
         ' With copy flag 1, picking a start code also sets the end code. Picking an end code never
         ' changes the start, and no range check runs here; that check happens on the To box's
         ' LostFocus.
-        If gudt項目Data(6).mintCopyFlag = 1 Then
+        If gudt項目Data(C_部門).mintCopyFlag = 1 Then
             Me.txt部門To.Text = Me.txt部門From.Text
             Me.lbl部門NmTo.Text = Me.lbl部門NmFrom.Text
         End If
@@ -536,22 +536,22 @@ Partial Public Class mFrmプリント範囲
         Dim strNM As String
 
 
-        If gudt項目Data(6).mintFlag = 10 Or gudt項目Data(6).mintFlag = 11 Then
+        If gudt項目Data(C_部門).mintFlag = 10 Or gudt項目Data(C_部門).mintFlag = 11 Then
 
 
             With gFrm部門選択
                 .gobjcommDB = gobjCommDB
 
-                .mint部門選択 = gudt項目Data(6).mintFlag
+                .mint部門選択 = gudt項目Data(C_部門).mintFlag
                 ' Strips "*" and ":" from the caption, so "*部門:" becomes "部門".
                 .mstr名称 = Replace(Replace(lbl部門.Text, "*", ""), ":", "")
 
                 ' With classification flag 1, the group range comes from the entered text, and Val
                 ' treats empty as 0. With no classification To box, the end equals the start.
-                If gudt項目Data(5).mintFlag = 1 Then
+                If gudt項目Data(C_分類).mintFlag = 1 Then
                     .mintGroup_S = CInt(Val(Me.txt分類From.Text))
 
-                    If gudt項目Data(5).mintToTxtFlag = 0 Then
+                    If gudt項目Data(C_分類).mintToTxtFlag = 0 Then
                         .mintGroup_E = CInt(Val(Me.txt分類From.Text))
                     Else
                         .mintGroup_E = CInt(Val(Me.txt分類To.Text))
@@ -560,8 +560,8 @@ Partial Public Class mFrmプリント範囲
                 End If
                 ' The department range passed to the dialog comes from the item's initial values,
                 ' not from the entered codes.
-                .mintBumon_S = CInt(gudt項目Data(6).mlngInitFrom)
-                .mintBumon_E = CInt(gudt項目Data(6).mlngInitTo)
+                .mintBumon_S = CInt(gudt項目Data(C_部門).mlngInitFrom)
+                .mintBumon_E = CInt(gudt項目Data(C_部門).mlngInitTo)
 
 
                 .gobjcommDB.mbln起動終了No_Log = True
@@ -608,7 +608,7 @@ Partial Public Class mFrmプリント範囲
 
         fncDbnri_Nm_Get = ""
         ' Looks up a name only for flag 1; any other flag, including 10 or 11, returns "".
-        If gudt項目Data(4).mintFlag = 1 Then
+        If gudt項目Data(C_大分).mintFlag = 1 Then
             'インデックスに探しているマスタKEY値を設定
             robjIDX(0) = intCd
 
@@ -638,7 +638,7 @@ Partial Public Class mFrmプリント範囲
         If Not ((mblnChk_Cancel = True) Or txt大分類From.NnsErrValue = True) Then
 
             If Me.txt大分類From.Text = Nothing Then
-                Me.txt大分類From.Text = CStr(gudt項目Data(4).mlngInitFrom) '初期値設定
+                Me.txt大分類From.Text = CStr(gudt項目Data(C_大分).mlngInitFrom) '初期値設定
                 Me.lbl大分類NmFrom.Text = fncDbnri_Nm_Get(CInt(Me.txt大分類From.Text))
                 mblnERR_On = True  '転送処理　再処理用
             Else
@@ -688,7 +688,7 @@ Partial Public Class mFrmプリント範囲
         If Not ((mblnChk_Cancel = True) Or txt大分類To.NnsErrValue = True) Then
 
             If Me.txt大分類To.Text = Nothing Then
-                Me.txt大分類To.Text = CStr(gudt項目Data(4).mlngInitTo) '初期値設定
+                Me.txt大分類To.Text = CStr(gudt項目Data(C_大分).mlngInitTo) '初期値設定
                 Me.lbl大分類NmTo.Text = fncDbnri_Nm_Get(CInt(Me.txt大分類To.Text))
                 mblnERR_On = True  '転送処理　再処理用
             Else
@@ -731,7 +731,7 @@ Partial Public Class mFrmプリント範囲
     End Sub
 
     Private Sub txt大分類From_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt大分類From.KeyDown
-        If gudt項目Data(4).mintCopyFlag = 1 Then
+        If gudt項目Data(C_大分).mintCopyFlag = 1 Then
             ' Only Enter arms the copy here; the department box also accepts Home.
             If e.KeyCode = System.Windows.Forms.Keys.Enter Then
                 If Me.txt大分類From.Text = Nothing Then Exit Sub
@@ -744,13 +744,13 @@ Partial Public Class mFrmプリント範囲
     Private Sub lbl大分類_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl大分類.MouseClick
 
         '項目名クリック時、指定コンボボックスのドロップダウンリストオープン
-        If gudt項目Data(4).mintToTxtFlag <> 1 Then Me.ActiveControl.Tag = 7 : subタグ処理()
+        If gudt項目Data(C_大分).mintToTxtFlag <> 1 Then Me.ActiveControl.Tag = 7 : subタグ処理()
 
     End Sub
 
     Private Sub cbo大分類From_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo大分類From.DropDown
 
-        cbo大分類From.SetBounds(gudt項目Data(4).mintPosX + C_Left_A, gudt項目Data(4).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo大分類From.SetBounds(gudt項目Data(C_大分).mintPosX + C_Left_A, gudt項目Data(C_大分).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo大分類From.MaxDropDownItems = 10   'ドロップダウンリスト行数セット
 
     End Sub
@@ -758,7 +758,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo大分類From_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo大分類From.DropDownClosed
 
 
-        cbo大分類From.SetBounds(gudt項目Data(4).mintPosX + C_Left_B, gudt項目Data(4).mintPosY, 20, 20)
+        cbo大分類From.SetBounds(gudt項目Data(C_大分).mintPosX + C_Left_B, gudt項目Data(C_大分).mintPosY, 20, 20)
         cbo大分類From.Refresh()
 
         Me.txt大分類To.Focus()
@@ -767,7 +767,7 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cbo大分類To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo大分類To.DropDown
 
-        cbo大分類To.SetBounds(gudt項目Data(4).mintPosX + C_Left_D, gudt項目Data(4).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        cbo大分類To.SetBounds(gudt項目Data(C_大分).mintPosX + C_Left_D, gudt項目Data(C_大分).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         cbo大分類To.MaxDropDownItems = 10
 
 
@@ -776,7 +776,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub cbo大分類To_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo大分類To.DropDownClosed
 
 
-        cbo大分類To.SetBounds(gudt項目Data(4).mintPosX + C_Left_E, gudt項目Data(4).mintPosY, 20, 20)
+        cbo大分類To.SetBounds(gudt項目Data(C_大分).mintPosX + C_Left_E, gudt項目Data(C_大分).mintPosY, 20, 20)
         cbo大分類To.Refresh()
 
         Me.txt大分類To.Focus()
@@ -795,7 +795,7 @@ Partial Public Class mFrmプリント範囲
         Call SubDBNRI_To_BUNRI_From()
 
 
-        If gudt項目Data(4).mintCopyFlag = 1 Then
+        If gudt項目Data(C_大分).mintCopyFlag = 1 Then
             Me.txt大分類To.Text = Me.txt大分類From.Text
             Me.lbl大分類NmTo.Text = Me.lbl大分類NmFrom.Text
         End If

@@ -14,28 +14,28 @@ Partial Public Class mFrmプリント範囲
 		Dim strNM As String
 
 		' Flags 10 and 11 are the free-selection modes. Any other flag leaves the label untouched.
-		If gudt項目Data(8).mintFlag = 10 Or gudt項目Data(8).mintFlag = 11 Then
+		If gudt項目Data(C_メーカー).mintFlag = 10 Or gudt項目Data(C_メーカー).mintFlag = 11 Then
 			' The dialog form is reused between calls, so every input is reassigned before each
 			' ShowDialog.
 			With gFrmメーカー選択
 
 				.gobjcommDB = gobjCommDB
 
-				.mintメーカー選択 = gudt項目Data(8).mintFlag
+				.mintメーカー選択 = gudt項目Data(C_メーカー).mintFlag
 				.mstr名称 = Replace(Replace(lblメーカー.Text, "*", ""), ":", "")
 				' When the 分類 range is in use and has no To box, From is used as both bounds. Val
 				' turns text into 0 when it has no leading number, e.g. Val("") = 0 and Val("12a")
 				' = 12.
-				If gudt項目Data(5).mintFlag = 1 Then
+				If gudt項目Data(C_分類).mintFlag = 1 Then
 					.mintGroup_S = CInt(Val(txt分類From.Text))
-					If gudt項目Data(5).mintToTxtFlag = 0 Then
+					If gudt項目Data(C_分類).mintToTxtFlag = 0 Then
 						.mintGroup_E = CInt(Val(txt分類From.Text))
 					Else
 						.mintGroup_E = CInt(Val(txt分類To.Text))
 					End If
 				End If
-				.mintmaker_S = gudt項目Data(8).mlngInitFrom
-				.mintmaker_E = gudt項目Data(8).mlngInitTo
+				.mintmaker_S = gudt項目Data(C_メーカー).mlngInitFrom
+				.mintmaker_E = gudt項目Data(C_メーカー).mlngInitTo
 
 				.gobjcommDB.mbln起動終了No_Log = True
 				.Visible = False
@@ -71,23 +71,23 @@ Partial Public Class mFrmプリント範囲
 		Dim strCD As String
 		Dim strNM As String
 
-		If gudt項目Data(15).mintFlag = 10 Or gudt項目Data(15).mintFlag = 11 Then
+		If gudt項目Data(C_レジ).mintFlag = 10 Or gudt項目Data(C_レジ).mintFlag = 11 Then
 			With gFrmレジ選択
 
 				.gobjcommDB = gobjCommDB
 
-				.mintレジ選択 = gudt項目Data(15).mintFlag
+				.mintレジ選択 = gudt項目Data(C_レジ).mintFlag
 				.mstr名称 = Replace(Replace(lblレジ.Text, "*", ""), ":", "")
-				If gudt項目Data(1).mintFlag = 1 Then
+				If gudt項目Data(C_店舗).mintFlag = 1 Then
 					.mintTenpo_S = CInt(Val(txt店舗From.Text))
-					If gudt項目Data(1).mintToTxtFlag = 0 Then
+					If gudt項目Data(C_店舗).mintToTxtFlag = 0 Then
 						.mintTenpo_E = CInt(Val(txt店舗From.Text))
 					Else
 						.mintTenpo_E = CInt(Val(txt店舗To.Text))
 					End If
 				End If
-				.mintReg_S = gudt項目Data(15).mlngInitFrom
-				.mintReg_E = gudt項目Data(15).mlngInitTo
+				.mintReg_S = gudt項目Data(C_レジ).mlngInitFrom
+				.mintReg_E = gudt項目Data(C_レジ).mlngInitTo
 
 				.gobjcommDB.mbln起動終了No_Log = True
 				.Visible = False
@@ -117,24 +117,24 @@ Partial Public Class mFrmプリント範囲
 		Dim strCD As String
 		Dim strNM As String
 
-		If gudt項目Data(7).mintFlag = 10 Or gudt項目Data(7).mintFlag = 11 Then
+		If gudt項目Data(C_仕入先).mintFlag = 10 Or gudt項目Data(C_仕入先).mintFlag = 11 Then
 			With gFrm仕入選択
 
 				.gobjcommDB = gobjCommDB
 
-				.mint仕入先選択 = gudt項目Data(7).mintFlag
+				.mint仕入先選択 = gudt項目Data(C_仕入先).mintFlag
 				.mstr名称 = Replace(Replace(lbl仕入先.Text, "*", ""), ":", "")
-				If gudt項目Data(5).mintFlag = 1 Then
+				If gudt項目Data(C_分類).mintFlag = 1 Then
 					.mintGroup_S = CInt(Val(txt分類From.Text))
-					If gudt項目Data(5).mintToTxtFlag = 0 Then
+					If gudt項目Data(C_分類).mintToTxtFlag = 0 Then
 						.mintGroup_E = CInt(Val(txt分類From.Text))
 					Else
 						.mintGroup_E = CInt(Val(txt分類To.Text))
 					End If
 				End If
 
-				.mintSiire_S = gudt項目Data(7).mlngInitFrom
-				.mintSiire_E = gudt項目Data(7).mlngInitTo
+				.mintSiire_S = gudt項目Data(C_仕入先).mlngInitFrom
+				.mintSiire_E = gudt項目Data(C_仕入先).mlngInitTo
 
 				.gobjcommDB.mbln起動終了No_Log = True
 				.ShowDialog()
@@ -255,7 +255,7 @@ Partial Public Class mFrmプリント範囲
 
 			' An empty box is filled with the configured default and its name is looked up again.
 			If Me.txt品番From.Text = vbNullString Then
-				Me.txt品番From.Text = gudt項目Data(16).mstrInitFrom
+				Me.txt品番From.Text = gudt項目Data(C_品番).mstrInitFrom
 
 				' The name lookup key is the supplier From code when gintMakerSiire = 1, otherwise
 				' the maker From code.
@@ -308,7 +308,7 @@ Partial Public Class mFrmプリント範囲
 		If mblnChk_Cancel = False And txt品番To.NnsErrValue = False Then
 
 			If Me.txt品番To.Text = vbNullString Then
-				Me.txt品番To.Text = gudt項目Data(16).mstrInitTo
+				Me.txt品番To.Text = gudt項目Data(C_品番).mstrInitTo
 
 				Me.lbl品番NmTo.Text = fncHINBAN_Nm_Get(Me.txtメーカーTo.Text, Me.txt品番To.Text)
 
@@ -343,7 +343,7 @@ Partial Public Class mFrmプリント範囲
 
 		' Copying is armed only for a non-empty value other than "0".
 		Select Case True
-			Case gudt項目Data(16).mintCopyFlag = 1 And (e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Home)
+			Case gudt項目Data(C_品番).mintCopyFlag = 1 And (e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Home)
 
 				If Me.txt品番From.Text = vbNullString Then
 					Exit Sub
@@ -361,14 +361,14 @@ Partial Public Class mFrmプリント範囲
 
 	Private Sub lbl品番_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl品番.MouseClick
 
-		Select Case gudt項目Data(16).mintFlag
+		Select Case gudt項目Data(C_品番).mintFlag
 			Case 10, 11
 				Sub品番自由選択()
 
 			Case Else
 				' Outside the free-selection modes, tag 31 is set on the active control before
 				' subタグ処理 runs.
-				If gudt項目Data(16).mintToTxtFlag <> 1 Then
+				If gudt項目Data(C_品番).mintToTxtFlag <> 1 Then
 					Me.ActiveControl.Tag = 31
 					subタグ処理()
 				End If
@@ -408,38 +408,38 @@ Partial Public Class mFrmプリント範囲
 		Dim strCD As String
 		Dim strNM As String
 
-		If gudt項目Data(16).mintFlag = 10 Or gudt項目Data(16).mintFlag = 11 Then
+		If gudt項目Data(C_品番).mintFlag = 10 Or gudt項目Data(C_品番).mintFlag = 11 Then
 			With gFrm品番選択
 
 				.gobjcommDB = gobjCommDB
 
-				.mint品番選択 = gudt項目Data(16).mintFlag
+				.mint品番選択 = gudt項目Data(C_品番).mintFlag
 				.mstr品番名称 = Replace(Replace(lbl品番.Text, "*", ""), ":", "")
 				' The maker range is taken from the supplier item (7) when gintMakerSiire = 1,
 				' otherwise from the maker item (8), matching the key used by fncHINBAN_Nm_Get.
 				If gintMakerSiire = 1 Then
-					.mstrメーカー名称 = Replace(Replace(gudt項目Data(7).mstrName, "*", ""), ":", "")
-					If gudt項目Data(7).mintFlag = 1 Then
+					.mstrメーカー名称 = Replace(Replace(gudt項目Data(C_仕入先).mstrName, "*", ""), ":", "")
+					If gudt項目Data(C_仕入先).mintFlag = 1 Then
 						.mintMaker_S = CInt(Val(txt仕入先From.Text))
-						If gudt項目Data(7).mintToTxtFlag = 0 Then
+						If gudt項目Data(C_仕入先).mintToTxtFlag = 0 Then
 							.mintMaker_E = CInt(Val(txt仕入先From.Text))
 						Else
 							.mintMaker_E = CInt(Val(txt仕入先To.Text))
 						End If
 					End If
 				Else
-					.mstrメーカー名称 = Replace(Replace(gudt項目Data(8).mstrName, "*", ""), ":", "")
-					If gudt項目Data(8).mintFlag = 1 Then
+					.mstrメーカー名称 = Replace(Replace(gudt項目Data(C_メーカー).mstrName, "*", ""), ":", "")
+					If gudt項目Data(C_メーカー).mintFlag = 1 Then
 						.mintMaker_S = CInt(Val(txtメーカーFrom.Text))
-						If gudt項目Data(8).mintToTxtFlag = 0 Then
+						If gudt項目Data(C_メーカー).mintToTxtFlag = 0 Then
 							.mintMaker_E = CInt(Val(txtメーカーFrom.Text))
 						Else
 							.mintMaker_E = CInt(Val(txtメーカーTo.Text))
 						End If
 					End If
 				End If
-				.mstrHinban_S = gudt項目Data(16).mstrInitFrom
-				.mstrHinban_E = gudt項目Data(16).mstrInitTo
+				.mstrHinban_S = gudt項目Data(C_品番).mstrInitFrom
+				.mstrHinban_E = gudt項目Data(C_品番).mstrInitTo
 
 				.gobjcommDB.mbln起動終了No_Log = True
 				.ShowDialog()
@@ -471,13 +471,13 @@ Partial Public Class mFrmプリント範囲
 		Dim strNM As String
 
 		' Only flag 10 opens this dialog; flag 11 does nothing here.
-		If gudt項目Data(9).mintFlag = 10 Then
+		If gudt項目Data(C_商品).mintFlag = 10 Then
 
 			With gFrm商品選択
 
 				.gobjcommDB = gobjCommDB
 
-				.mint商品選択 = gudt項目Data(9).mintFlag
+				.mint商品選択 = gudt項目Data(C_商品).mintFlag
 				.mstr名称 = Replace(Replace(lbl商品.Text, "*", ""), ":", "")
 
 				.gobjcommDB.mbln起動終了No_Log = True
@@ -519,7 +519,7 @@ Partial Public Class mFrmプリント範囲
 
         fncKisetu_Nm_Get = ""
 
-        If gudt項目Data(19).mintFlag = 1 Then
+        If gudt項目Data(C_季節).mintFlag = 1 Then
 
             iFind(0) = intCd
             dr = gdtbKisetu.Rows.Find(iFind)
@@ -546,7 +546,7 @@ Partial Public Class mFrmプリント範囲
         If mblnChk_Cancel = False And txt季節From.NnsErrValue = False Then
 
             If Me.txt季節From.Text = vbNullString Then
-                Me.txt季節From.Text = gudt項目Data(19).mlngInitFrom
+                Me.txt季節From.Text = gudt項目Data(C_季節).mlngInitFrom
                 Me.lbl季節NmFrom.Text = fncKisetu_Nm_Get(CInt(Me.txt季節From.Text))
                 mblnERR_On = True
             Else
@@ -583,7 +583,7 @@ Partial Public Class mFrmプリント範囲
 
             ' An empty To box is filled with the default and its name.
             If Me.txt季節To.Text = vbNullString Then
-                Me.txt季節To.Text = gudt項目Data(19).mlngInitTo
+                Me.txt季節To.Text = gudt項目Data(C_季節).mlngInitTo
                 Me.lbl季節NmTo.Text = fncKisetu_Nm_Get(CInt(Me.txt季節To.Text))
                 mblnERR_On = True
             Else
@@ -621,7 +621,7 @@ Partial Public Class mFrmプリント範囲
     Private Sub txt季節From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt季節From.KeyDown
 
         Select Case True
-            Case gudt項目Data(19).mintCopyFlag = 1 And e.KeyCode = Keys.Enter
+            Case gudt項目Data(C_季節).mintCopyFlag = 1 And e.KeyCode = Keys.Enter
                 If Me.txt季節From.Text = vbNullString Then
                     Exit Sub
                 End If
@@ -639,12 +639,12 @@ Partial Public Class mFrmプリント範囲
 
         ' The label click opens the free selection for flags 10 and 11. Sub季節自由選択 itself does not
         ' check the flag.
-        Select Case gudt項目Data(19).mintFlag
+        Select Case gudt項目Data(C_季節).mintFlag
             Case 10, 11
                 Sub季節自由選択()
 
             Case Else
-                If gudt項目Data(19).mintToTxtFlag = 0 Then
+                If gudt項目Data(C_季節).mintToTxtFlag = 0 Then
                     Me.ActiveControl.Tag = 37
                     subタグ処理()
                 End If
@@ -656,14 +656,14 @@ Partial Public Class mFrmプリント範囲
 
         ' While the list is open the combo is widened to C_ComboBoxWidth; on close it shrinks back
         ' to a 20x20 button at its own offset.
-        Me.cbo季節From.SetBounds(gudt項目Data(19).mintPosX + C_Left_A, gudt項目Data(19).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        Me.cbo季節From.SetBounds(gudt項目Data(C_季節).mintPosX + C_Left_A, gudt項目Data(C_季節).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         Me.cbo季節From.MaxDropDownItems = 10
 
     End Sub
 
     Private Sub cbo季節From_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo季節From.DropDownClosed
 
-        Me.cbo季節From.SetBounds(gudt項目Data(19).mintPosX + C_Left_B, gudt項目Data(19).mintPosY, 20, 20)
+        Me.cbo季節From.SetBounds(gudt項目Data(C_季節).mintPosX + C_Left_B, gudt項目Data(C_季節).mintPosY, 20, 20)
         Me.cbo季節From.Refresh()
         ' After a pick from the From list, input continues in the To box.
         Me.txt季節To.Focus()
@@ -673,14 +673,14 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub cbo季節To_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo季節To.DropDown
 
-        Me.cbo季節To.SetBounds(gudt項目Data(19).mintPosX + C_Left_D, gudt項目Data(19).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
+        Me.cbo季節To.SetBounds(gudt項目Data(C_季節).mintPosX + C_Left_D, gudt項目Data(C_季節).mintPosY, C_ComboBoxWidth, C_ComboBoxHeight)
         Me.cbo季節To.MaxDropDownItems = 10
 
     End Sub
 
     Private Sub cbo季節To_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo季節To.DropDownClosed
 
-        Me.cbo季節To.SetBounds(gudt項目Data(19).mintPosX + C_Left_E, gudt項目Data(19).mintPosY, 20, 20)
+        Me.cbo季節To.SetBounds(gudt項目Data(C_季節).mintPosX + C_Left_E, gudt項目Data(C_季節).mintPosY, 20, 20)
         Me.cbo季節To.Refresh()
         Me.txt季節To.Focus()
 
@@ -700,7 +700,7 @@ Partial Public Class mFrmプリント範囲
         Me.lbl季節NmFrom.Text = dr.Item("NM")
         ' With copying enabled, picking From also sets To straight away, without waiting for focus
         ' loss.
-        If gudt項目Data(19).mintCopyFlag = 1 Then
+        If gudt項目Data(C_季節).mintCopyFlag = 1 Then
             Me.txt季節To.Text = Me.txt季節From.Text
             Me.lbl季節NmTo.Text = Me.lbl季節NmFrom.Text
         End If
@@ -727,10 +727,10 @@ Partial Public Class mFrmプリント範囲
 
                 .gobjcommDB = gobjCommDB
 
-                .mint季節選択 = gudt項目Data(19).mintFlag
+                .mint季節選択 = gudt項目Data(C_季節).mintFlag
                 .mstr名称 = Replace(Replace(lbl季節.Text, "*", ""), ":", "")
-                .mintKisetu_S = gudt項目Data(19).mlngInitFrom
-                .mintKisetu_E = gudt項目Data(19).mlngInitTo
+                .mintKisetu_S = gudt項目Data(C_季節).mlngInitFrom
+                .mintKisetu_E = gudt項目Data(C_季節).mlngInitTo
 
                 .gobjcommDB.mbln起動終了No_Log = True
                 .ShowDialog()

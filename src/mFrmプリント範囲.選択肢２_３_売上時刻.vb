@@ -439,7 +439,7 @@ Partial Public Class mFrmプリント範囲
 
             ' The name labels are hidden only when item 2's note flag is 0. Otherwise they keep
             ' their current visibility.
-            If gudt項目Data(2).mintNoteFlag = 0 Then
+            If gudt項目Data(C_年月).mintNoteFlag = 0 Then
                 lbl年月NmFrom.Visible = False
                 lbl年月NmTo.Visible = False
             End If
@@ -454,7 +454,7 @@ Partial Public Class mFrmプリント範囲
             cbo日付To.Visible = False
 
             ' The date name labels are changed only when item 3's note flag is 0.
-            If gudt項目Data(3).mintNoteFlag = 0 Then
+            If gudt項目Data(C_日付).mintNoteFlag = 0 Then
                 lbl日付NmFrom.Visible = True
                 lbl日付NmTo.Visible = False
             End If
@@ -492,7 +492,7 @@ Partial Public Class mFrmプリント範囲
             cbo年月To.Visible = True
 
             ' The year-month name labels are shown only when item 2's note flag is 0.
-            If gudt項目Data(2).mintNoteFlag = 0 Then
+            If gudt項目Data(C_年月).mintNoteFlag = 0 Then
                 lbl年月NmFrom.Visible = True
                 lbl年月NmTo.Visible = True
             End If
@@ -505,7 +505,7 @@ Partial Public Class mFrmプリント範囲
             Me.txt日付To.Visible = True
             cbo日付To.Visible = True
 
-            If gudt項目Data(3).mintNoteFlag = 0 Then
+            If gudt項目Data(C_日付).mintNoteFlag = 0 Then
                 lbl日付NmFrom.Visible = True
                 lbl日付NmTo.Visible = True
             End If
@@ -522,7 +522,7 @@ Partial Public Class mFrmプリント範囲
 
             ' The start year-month is copied to the end only when item 2's To flag is 0. Otherwise
             ' the end keeps its own value.
-            If gudt項目Data(2).mintToTxtFlag = 0 Then
+            If gudt項目Data(C_年月).mintToTxtFlag = 0 Then
                 Me.txt年月To.Text = Me.txt年月From.Text
             End If
 
@@ -584,7 +584,7 @@ Partial Public Class mFrmプリント範囲
             ' An empty start is replaced with item 30's start default, and the error flag is
             ' raised so the caller can tell that a default was filled in.
             If Me.txtUTimeFrom.Text = vbNullString Then
-                Me.txtUTimeFrom.Text = gudt項目Data(30).mlngInitFrom
+                Me.txtUTimeFrom.Text = gudt項目Data(C_売上時刻).mlngInitFrom
                 Me.mblnERR_On = True
             End If
 
@@ -595,7 +595,7 @@ Partial Public Class mFrmプリント範囲
             Else
                 ' The start is copied to the end only when item 30's copy flag is 1. Any other
                 ' value leaves the end time as the user typed it.
-                If gudt項目Data(30).mintCopyFlag = 1 Then
+                If gudt項目Data(C_売上時刻).mintCopyFlag = 1 Then
                     Me.txtUTimeTo.Text = Me.txtUTimeFrom.Text
                 End If
             End If
@@ -634,7 +634,7 @@ Partial Public Class mFrmプリント範囲
             ' An empty end is replaced with item 30's end default before the comparison, and the
             ' error flag is raised.
             If Me.txtUTimeTo.Text = vbNullString Then
-                Me.txtUTimeTo.Text = gudt項目Data(30).mlngInitTo
+                Me.txtUTimeTo.Text = gudt項目Data(C_売上時刻).mlngInitTo
                 Me.mblnERR_On = True
             End If
 
