@@ -83,7 +83,7 @@ Partial Public Class mFrmプリント範囲
 
     End Function
 
-    Private Function FncRejmf_Home_Chk() As Boolean
+    Private Function FncRegmf_Home_Chk() As Boolean
 
         Dim blnRtn As Boolean = False
 

@@ -14,7 +14,7 @@ Partial Public Class mFrmプリント範囲
     Private Function FncDateCheck2() As Boolean
         ' Once this turns False, every later block is skipped, so focus stays on the first bad
         ' box.
-        Dim RtnInt As Boolean = True
+        Dim blnRtn As Boolean = True
 
         'フォルトを鳴らさなくする
         SelectNextControl(Me.ActiveControl, True, True, True, True)
@@ -26,7 +26,7 @@ Partial Public Class mFrmプリント範囲
             '-----------------------------------------------------
 
             '年月
-            If RtnInt = True Then
+            If blnRtn = True Then
                 If txt年月From.Visible = True Then
 
                     ' Comparing Text to Nothing also matches an empty string, so a blank box
@@ -39,11 +39,11 @@ Partial Public Class mFrmプリント範囲
                     Else
                         txt年月From.Focus()
                         txt年月From.SelectAll()
-                        RtnInt = False
+                        blnRtn = False
                     End If
                 End If
 
-                If RtnInt = True Then
+                If blnRtn = True Then
                     If txt年月To.Visible = True Then
 
                         If txt年月To.Text = Nothing Then : txt年月To.Text = "0" : End If
@@ -52,14 +52,14 @@ Partial Public Class mFrmプリント範囲
                         Else
                             txt年月To.Focus()
                             txt年月To.SelectAll()
-                            RtnInt = False
+                            blnRtn = False
                         End If
                     End If
                 End If
             End If
 
             '日付
-            If RtnInt = True Then
+            If blnRtn = True Then
                 ' Unlike the numbered date pairs below, this pair treats 0 and 99999999 as errors
                 ' rather than open bounds.
                 If txt日付From.Visible = True Then
@@ -71,18 +71,18 @@ Partial Public Class mFrmプリント範囲
                     If CInt(Replace(txt日付From.Text, "/", "")) = 0 Then
                         txt日付From.Focus()
                         txt日付From.SelectAll()
-                        RtnInt = False
+                        blnRtn = False
                     Else
                         If IsDate(txt日付From.Text) = True Then
                             txt日付From.Text = Format(CDate(txt日付From.Text), "yyyy/MM/dd")
                         Else
                             txt日付From.Focus()
                             txt日付From.SelectAll()
-                            RtnInt = False
+                            blnRtn = False
                         End If
                     End If
                 End If
-                If RtnInt = True Then
+                If blnRtn = True Then
                     If txt日付To.Visible = True Then
 
                         If txt日付To.Text = Nothing Then : txt日付To.Text = "0" : End If
@@ -91,14 +91,14 @@ Partial Public Class mFrmプリント範囲
                         If CInt(Replace(txt日付To.Text, "/", "")) = 99999999 Then
                             txt日付To.Focus()
                             txt日付To.SelectAll()
-                            RtnInt = False
+                            blnRtn = False
                         Else
                             If IsDate(txt日付To.Text) = True Then
                                 txt日付To.Text = Format(CDate(txt日付To.Text), "yyyy/MM/dd")
                             Else
                                 txt日付To.Focus()
                                 txt日付To.SelectAll()
-                                RtnInt = False
+                                blnRtn = False
                             End If
                         End If
                     End If
@@ -106,7 +106,7 @@ Partial Public Class mFrmプリント範囲
             End If
 
             '年月日１
-            If RtnInt = True Then
+            If blnRtn = True Then
                 If txt年月日From.Visible = True Then
 
                     ' This pair allows a blank start date. Blank becomes "0", and the next line
@@ -121,11 +121,11 @@ Partial Public Class mFrmプリント範囲
                         Else
                             txt年月日From.Focus()
                             txt年月日From.SelectAll()
-                            RtnInt = False
+                            blnRtn = False
                         End If
                     End If
                 End If
-                If RtnInt = True Then
+                If blnRtn = True Then
                     If txt年月日To.Visible = True Then
 
                         If txt年月日To.Text = Nothing Then : txt年月日To.Text = "99999999" : End If
@@ -138,7 +138,7 @@ Partial Public Class mFrmプリント範囲
                             Else
                                 txt年月日To.Focus()
                                 txt年月日To.SelectAll()
-                                RtnInt = False
+                                blnRtn = False
                             End If
                         End If
                     End If
@@ -147,7 +147,7 @@ Partial Public Class mFrmプリント範囲
 
 
             '年月日２
-            If RtnInt = True Then
+            If blnRtn = True Then
                 If txt年月日２From.Visible = True Then
 
                     If txt年月日２From.Text = Nothing Then : txt年月日２From.Text = "0" : End If
@@ -159,11 +159,11 @@ Partial Public Class mFrmプリント範囲
                         Else
                             txt年月日２From.Focus()
                             txt年月日２From.SelectAll()
-                            RtnInt = False
+                            blnRtn = False
                         End If
                     End If
                 End If
-                If RtnInt = True Then
+                If blnRtn = True Then
                     If txt年月日２To.Visible = True Then
 
                         If txt年月日２To.Text = Nothing Then : txt年月日２To.Text = "99999999" : End If
@@ -176,7 +176,7 @@ Partial Public Class mFrmプリント範囲
                             Else
                                 txt年月日２To.Focus()
                                 txt年月日２To.SelectAll()
-                                RtnInt = False
+                                blnRtn = False
                             End If
                         End If
                     End If
@@ -185,7 +185,7 @@ Partial Public Class mFrmプリント範囲
 
 
             '年月日３
-            If RtnInt = True Then
+            If blnRtn = True Then
                 If txt年月日３From.Visible = True Then
 
                     If txt年月日３From.Text = Nothing Then : txt年月日３From.Text = "0" : End If
@@ -197,11 +197,11 @@ Partial Public Class mFrmプリント範囲
                         Else
                             txt年月日３From.Focus()
                             txt年月日３From.SelectAll()
-                            RtnInt = False
+                            blnRtn = False
                         End If
                     End If
                 End If
-                If RtnInt = True Then
+                If blnRtn = True Then
                     If txt年月日３To.Visible = True Then
 
                         If txt年月日３To.Text = Nothing Then : txt年月日３To.Text = "99999999" : End If
@@ -214,7 +214,7 @@ Partial Public Class mFrmプリント範囲
                             Else
                                 txt年月日３To.Focus()
                                 txt年月日３To.SelectAll()
-                                RtnInt = False
+                                blnRtn = False
                             End If
                         End If
                     End If
@@ -223,7 +223,7 @@ Partial Public Class mFrmプリント範囲
 
 
             '年月日４
-            If RtnInt = True Then
+            If blnRtn = True Then
                 If txt年月日４From.Visible = True Then
 
                     If txt年月日４From.Text = Nothing Then : txt年月日４From.Text = "0" : End If
@@ -235,11 +235,11 @@ Partial Public Class mFrmプリント範囲
                         Else
                             txt年月日４From.Focus()
                             txt年月日４From.SelectAll()
-                            RtnInt = False
+                            blnRtn = False
                         End If
                     End If
                 End If
-                If RtnInt = True Then
+                If blnRtn = True Then
                     If txt年月日４To.Visible = True Then
 
                         If txt年月日４To.Text = Nothing Then : txt年月日４To.Text = "99999999" : End If
@@ -252,7 +252,7 @@ Partial Public Class mFrmプリント範囲
                             Else
                                 txt年月日４To.Focus()
                                 txt年月日４To.SelectAll()
-                                RtnInt = False
+                                blnRtn = False
                             End If
                         End If
                     End If
@@ -260,7 +260,7 @@ Partial Public Class mFrmプリント範囲
             End If
 
             '年月日５
-            If RtnInt = True Then
+            If blnRtn = True Then
                 If txt年月日５From.Visible = True Then
 
                     If txt年月日５From.Text = Nothing Then : txt年月日５From.Text = "0" : End If
@@ -272,11 +272,11 @@ Partial Public Class mFrmプリント範囲
                         Else
                             txt年月日５From.Focus()
                             txt年月日５From.SelectAll()
-                            RtnInt = False
+                            blnRtn = False
                         End If
                     End If
                 End If
-                If RtnInt = True Then
+                If blnRtn = True Then
                     If txt年月日５To.Visible = True Then
 
                         If txt年月日５To.Text = Nothing Then : txt年月日５To.Text = "99999999" : End If
@@ -289,14 +289,14 @@ Partial Public Class mFrmプリント範囲
                             Else
                                 txt年月日５To.Focus()
                                 txt年月日５To.SelectAll()
-                                RtnInt = False
+                                blnRtn = False
                             End If
                         End If
                     End If
                 End If
             End If
 
-            If RtnInt = False Then
+            If blnRtn = False Then
                 ' One message covers every failing box. It comes after focus has been set, so the
                 ' bad box is selected once the message closes.
                 MsgBox("日付入力を確認してください")
@@ -305,14 +305,14 @@ Partial Public Class mFrmプリント範囲
         Else
             ' When input errors are pending, no box is reformatted and no message is shown. The
             ' function simply returns False.
-            RtnInt = False
+            blnRtn = False
         End If
 
         ' The function-key panel is refreshed on every path, whether the check passed, failed or
         ' was blocked.
         CntFP.cntsubFP_Disp(1)
 
-        Return RtnInt
+        Return blnRtn
     End Function
 
 #End Region

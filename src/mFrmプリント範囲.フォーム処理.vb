@@ -715,11 +715,11 @@ Partial Public Class mFrmプリント範囲
     ''' Shared by every registered box. It relies on the slot number stored in the Tag on Shown.
     ''' </summary>
     Public Sub subTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim _Intndx As Integer
+        Dim intIndex As Integer
         ' DirectCast throws if a control other than a TextBox is wired to this handler.
-        _Intndx = CInt(DirectCast(sender, System.Windows.Forms.TextBox).Tag)        'SENDERからTAG値を取得()
-        Call subメモ設定(_Intndx)
-        RaiseEvent Frmプリント範囲_Got(_Intndx)
+        intIndex = CInt(DirectCast(sender, System.Windows.Forms.TextBox).Tag)        'SENDERからTAG値を取得()
+        Call subメモ設定(intIndex)
+        RaiseEvent Frmプリント範囲_Got(intIndex)
     End Sub
 #End Region
 End Class

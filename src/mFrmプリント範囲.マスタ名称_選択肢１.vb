@@ -276,7 +276,7 @@ Partial Public Class mFrmプリント範囲
         Dim intK部門min As Integer
         Dim intK部門max As Integer
         Dim intK分類min As Integer
-        Dim intk分類ｍax As Integer
+        Dim intK分類max As Integer
         Dim intK店舗min As Integer
 
         ' The product list is filtered by range only when gintIniSyohnCbo is 0. Otherwise
@@ -295,16 +295,16 @@ Partial Public Class mFrmプリント範囲
             ' non-numeric text.
             If gudt項目Data(C_分類).mintFlag = 0 Then '分類
                 intK分類min = 0
-                intk分類ｍax = 9999
+                intK分類max = 9999
             ElseIf txt分類To.Visible = False And CInt(txt分類From.Text) = 0 Then
                 intK分類min = 0
-                intk分類ｍax = 9999
+                intK分類max = 9999
             ElseIf txt分類To.Visible = False Then
                 intK分類min = CInt(txt分類From.Text)
-                intk分類ｍax = CInt(txt分類From.Text)
+                intK分類max = CInt(txt分類From.Text)
             Else
                 intK分類min = CInt(txt分類From.Text)
-                intk分類ｍax = CInt(txt分類To.Text)
+                intK分類max = CInt(txt分類To.Text)
             End If
             ' For departments, a hidden To box means a single code. A From value of 0 widens it to
             ' 0..9999, e.g. From "12" gives 12..12 and From "0" gives 0..9999.
@@ -337,7 +337,7 @@ Partial Public Class mFrmプリント範囲
                 ' ShowDialog blocks until the wait form closes, so this query starts only after
                 ' that. gdtbSyohn was cleared above, so it ends up holding only rows within the
                 ' store, category and department ranges.
-                Call .FncSQL_DataTable_Get_条件_100(gdtbSyohn, intK店舗min, intK分類min, intk分類ｍax, intK部門min, intK部門max)
+                Call .FncSQL_DataTable_Get_条件_100(gdtbSyohn, intK店舗min, intK分類min, intK分類max, intK部門min, intK部門max)
 
             End With
         End If
