@@ -1,4 +1,4 @@
-Imports ORACLE.DataAccess.Client
+Imports Oracle.DataAccess.Client
 Imports Microsoft
 
 Partial Public Class mFrmプリント範囲

@@ -650,7 +650,7 @@ Partial Public Class mFrmプリント範囲
                         CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
-                Me.CntFP.cntsubFP_Disp((5)) '点滅マスターエラーメッセージ表示
+                Me.CntFP.cntsubFP_Disp(5) '点滅マスターエラーメッセージ表示
 
                 ' Focus goes back to the end box, so the user corrects the end time rather than
                 ' the start.
@@ -661,7 +661,7 @@ Partial Public Class mFrmプリント範囲
                 Me.CntFP.mcntFPstrMsg = ""
                 ' Showing an empty message in the same display mode removes any earlier range
                 ' message once the range is valid.
-                Me.CntFP.cntsubFP_Disp((5)) '点滅マスターエラーメッセージ表示
+                Me.CntFP.cntsubFP_Disp(5) '点滅マスターエラーメッセージ表示
                 Me.mblnERR_On = False
             End If
 
