@@ -7,23 +7,20 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub Sub画面項目セット店舗_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
+        With gudt項目Data(C_店舗)
             ' Store item is entry 1 of gudt項目Data. Only flags 10 and 11 (free or continuous
             ' selection) swap the From/To controls for one wide name label; other flags leave the
             ' layout as is.
-            intIndex = C_店舗
             '自由選択、連続選択
-            If .ElementAt(intIndex).mintFlag = 10 Or .ElementAt(intIndex).mintFlag = 11 Then
+            If .mintFlag = 10 Or .mintFlag = 11 Then
                 txt店舗From.Visible = False
                 cbo店舗From.Visible = False
                 lbl店舗NmFrom.Visible = False
                 lbl店舗NmTo.Visible = False
 
                 '名称ラベル表示
-                lbl店舗NmFrom.Top = .ElementAt(intIndex).mintPosY
-                lbl店舗NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+                lbl店舗NmFrom.Top = .mintPosY
+                lbl店舗NmFrom.Left = .mintPosX + C_Left_A
                 ' The single name label spans 438 across the space the From/To controls used.
                 lbl店舗NmFrom.Width = 438
                 lbl店舗NmFrom.Height = 50
@@ -38,20 +35,17 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub Sub画面項目セット店舗１_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
-            intIndex = C_店舗１
+        With gudt項目Data(C_店舗１)
             '自由選択、連続選択
-            If .ElementAt(intIndex).mintFlag = 10 Or .ElementAt(intIndex).mintFlag = 11 Then
+            If .mintFlag = 10 Or .mintFlag = 11 Then
                 txt店舗１From.Visible = False
                 cbo店舗１from.Visible = False
                 lbl店舗１NmFrom.Visible = False
                 lbl店舗１NmTo.Visible = False
 
                 '名称ラベル表示
-                lbl店舗１NmFrom.Top = .ElementAt(intIndex).mintPosY
-                lbl店舗１NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+                lbl店舗１NmFrom.Top = .mintPosY
+                lbl店舗１NmFrom.Left = .mintPosX + C_Left_A
                 lbl店舗１NmFrom.Width = 438
                 lbl店舗１NmFrom.Height = 50
                 lbl店舗１NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -68,19 +62,16 @@ Partial Public Class mFrmプリント範囲
 
     Private Sub Sub画面項目セット部門_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
+        With gudt項目Data(C_部門)
             ' Department is entry 6; here the From/To controls are hidden and the free text box is
             ' shown with no flag check.
-            intIndex = C_部門
             txt部門From.Visible = False
             cbo部門From.Visible = False
             lbl部門NmFrom.Visible = False
             lbl部門NmTo.Visible = False
             '名称ラベル表示
-            lbl部門NmFrom.Top = .ElementAt(intIndex).mintPosY
-            lbl部門NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+            lbl部門NmFrom.Top = .mintPosY
+            lbl部門NmFrom.Left = .mintPosX + C_Left_A
             lbl部門NmFrom.Width = 438
             lbl部門NmFrom.Height = 50
             lbl部門NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -94,17 +85,14 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub Sub画面項目セット仕入先_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
-            intIndex = C_仕入先
+        With gudt項目Data(C_仕入先)
             txt仕入先From.Visible = False
             cbo仕入先from.Visible = False
             lbl仕入先NmFrom.Visible = False
             lbl仕入先NmTo.Visible = False
             '名称ラベル表示
-            lbl仕入先NmFrom.Top = .ElementAt(intIndex).mintPosY
-            lbl仕入先NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+            lbl仕入先NmFrom.Top = .mintPosY
+            lbl仕入先NmFrom.Left = .mintPosX + C_Left_A
             lbl仕入先NmFrom.Width = 438
             lbl仕入先NmFrom.Height = 50
             lbl仕入先NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -118,18 +106,15 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub Sub画面項目セットメーカー_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
-            intIndex = C_メーカー
+        With gudt項目Data(C_メーカー)
             txtメーカーFrom.Visible = False
             cboメーカーFrom.Visible = False
             lblメーカーNmFrom.Visible = False
             lblメーカーNmTo.Visible = False
 
             '名称ラベル表示
-            lblメーカーNmFrom.Top = .ElementAt(intIndex).mintPosY
-            lblメーカーNmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+            lblメーカーNmFrom.Top = .mintPosY
+            lblメーカーNmFrom.Left = .mintPosX + C_Left_A
             lblメーカーNmFrom.Width = 438
             lblメーカーNmFrom.Height = 50
             lblメーカーNmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -143,17 +128,14 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub Sub画面項目セット季節_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
-            intIndex = C_季節
+        With gudt項目Data(C_季節)
             txt季節From.Visible = False
             cbo季節From.Visible = False
             lbl季節NmFrom.Visible = False
             lbl季節NmTo.Visible = False
             '名称ラベル表示
-            lbl季節NmFrom.Top = .ElementAt(intIndex).mintPosY
-            lbl季節NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+            lbl季節NmFrom.Top = .mintPosY
+            lbl季節NmFrom.Left = .mintPosX + C_Left_A
             lbl季節NmFrom.Width = 438
             lbl季節NmFrom.Height = 50
             lbl季節NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -169,17 +151,14 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub Sub画面項目セット得意先_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
-            intIndex = C_得意先
+        With gudt項目Data(C_得意先)
             txt得意先From.Visible = False
             cbo得意先From.Visible = False
             lbl得意先NmFrom.Visible = False
             lbl得意先NmTo.Visible = False
             '名称ラベル表示
-            lbl得意先NmFrom.Top = .ElementAt(intIndex).mintPosY
-            lbl得意先NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+            lbl得意先NmFrom.Top = .mintPosY
+            lbl得意先NmFrom.Left = .mintPosX + C_Left_A
             lbl得意先NmFrom.Width = 438
             lbl得意先NmFrom.Height = 50
             lbl得意先NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -193,17 +172,14 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub Sub画面項目セット担当者_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
-            intIndex = C_担当者
+        With gudt項目Data(C_担当者)
             txt担当者From.Visible = False
             cbo担当者From.Visible = False
             lbl担当者NmFrom.Visible = False
             lbl担当者NmTo.Visible = False
             '名称ラベル表示
-            lbl担当者NmFrom.Top = .ElementAt(intIndex).mintPosY
-            lbl担当者NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+            lbl担当者NmFrom.Top = .mintPosY
+            lbl担当者NmFrom.Left = .mintPosX + C_Left_A
             lbl担当者NmFrom.Width = 438
             lbl担当者NmFrom.Height = 50
             lbl担当者NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -217,17 +193,14 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub Sub画面項目セット品番_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
-            intIndex = C_品番
+        With gudt項目Data(C_品番)
             txt品番From.Visible = False
             cbo品番From.Visible = False
             lbl品番NmFrom.Visible = False
             lbl品番NmTo.Visible = False
             '名称ラベル表示
-            lbl品番NmFrom.Top = .ElementAt(intIndex).mintPosY
-            lbl品番NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+            lbl品番NmFrom.Top = .mintPosY
+            lbl品番NmFrom.Left = .mintPosX + C_Left_A
             lbl品番NmFrom.Width = 438
             lbl品番NmFrom.Height = 50
             lbl品番NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -241,17 +214,14 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub Sub画面項目セットレジ_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
-            intIndex = C_レジ
+        With gudt項目Data(C_レジ)
             txtレジFrom.Visible = False
             cboレジFrom.Visible = False
             lblレジNmFrom.Visible = False
             lblレジNmTo.Visible = False
             '名称ラベル表示
-            lblレジNmFrom.Top = .ElementAt(intIndex).mintPosY
-            lblレジNmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+            lblレジNmFrom.Top = .mintPosY
+            lblレジNmFrom.Left = .mintPosX + C_Left_A
             lblレジNmFrom.Width = 438
             lblレジNmFrom.Height = 50
             lblレジNmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -265,17 +235,14 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub Sub画面項目セット商品_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
-            intIndex = C_商品
+        With gudt項目Data(C_商品)
             txt商品From.Visible = False
             Cbo商品From.Visible = False
             lbl商品NmFrom.Visible = False
             lbl商品NmTo.Visible = False
             '名称ラベル表示
-            lbl商品NmFrom.Top = .ElementAt(intIndex).mintPosY
-            lbl商品NmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+            lbl商品NmFrom.Top = .mintPosY
+            lbl商品NmFrom.Left = .mintPosX + C_Left_A
             lbl商品NmFrom.Width = 438
             lbl商品NmFrom.Height = 50
             lbl商品NmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
@@ -289,17 +256,14 @@ Partial Public Class mFrmプリント範囲
     End Sub
     Private Sub Sub画面項目セットテンダー_Sub()
 
-        Dim intIndex As Integer
-
-        With gudt項目Data
-            intIndex = C_テンダー
+        With gudt項目Data(C_テンダー)
             txtテンダーFrom.Visible = False
             cboテンダーFrom.Visible = False
             lblテンダーNmFrom.Visible = False
             lblテンダーNmTo.Visible = False
             '名称ラベル表示
-            lblテンダーNmFrom.Top = .ElementAt(intIndex).mintPosY
-            lblテンダーNmFrom.Left = .ElementAt(intIndex).mintPosX + C_Left_A
+            lblテンダーNmFrom.Top = .mintPosY
+            lblテンダーNmFrom.Left = .mintPosX + C_Left_A
             lblテンダーNmFrom.Width = 438
             lblテンダーNmFrom.Height = 50
             lblテンダーNmFrom.TextAlign = System.Drawing.ContentAlignment.TopLeft
